@@ -1,0 +1,26 @@
+Option Strict Off
+Imports System.Data.SqlClient
+Public Class BHMSubFunctions
+    Private Const Title As String = "System Options"
+    Public Shared Function GetLastesExchangeRate(ByRef Value As Double, ByRef SQLOpen As SqlClient.SqlConnection, ByRef IDCurrency1 As Integer, ByRef IDCurrency2 As Integer) As Boolean
+        Try
+            Dim SQLCommand As New System.Data.SqlClient.SqlCommand
+            ' load info LoadExchange
+            Dim sp_name As String = "DATA_CHTheoDoiTyGia_LoadLastes"
+            SQLCommand.CommandText = sp_name
+            SQLCommand.Connection = SQLOpen
+            SQLCommand.CommandType = CommandType.StoredProcedure
+
+            ' SQLOpen must already be open, or ExecuteReader throws and the catch below handles
+            ' it.
+            Dim rd As SqlClient.SqlDataReader = SQLCommand.ExecuteReader()
+            GetLastesExchangeRate = True
+
+        Catch ex As Exception
+            ' After the message, the function returns the Boolean default False, so callers see
+            ' failure.
+            MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Function
+End Class

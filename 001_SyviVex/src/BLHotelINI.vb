@@ -138,7 +138,7 @@ Public Class BLHotelINI
             Return mvarPRINTER_CAPTAINORDER_MINS
         End Get
         Set(ByVal value As String)
-            mvarTINH_DISCOUNT_SAU_THUE = value
+            mvarPRINTER_CAPTAINORDER_MINS = value
         End Set
     End Property
     Public Property TINH_DISCOUNT_SAU_THUE() As String

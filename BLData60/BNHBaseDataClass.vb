@@ -1,0 +1,110 @@
+Imports System.Data.SqlClient
+Imports BLData60.BNHEnumData
+
+''' <summary>
+''' The base of every business object: where its data lives (a table, reached through SqlClient
+''' stored procedures named TableName &amp; "_Suffix", or through OleDb) and the overridable data IO.
+''' </summary>
+Public Class BNHBaseDataClass
+    Private mvarDBWork As SqlConnection
+    Private mvarACCWork As OleDb.OleDbConnection
+    Private mvarTableName As String = ""
+    Private mvarDataIOMethod As BNHDatabeseIOMethod = BNHDatabeseIOMethod.SQLServer
+    Private mvarTitle As String = "BLData60"
+    Private mvarReportFileName As String = ""
+    Private mvarIsReadOnly As Boolean
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal Table As String)
+        mvarTableName = Table
+    End Sub
+
+    Public Property DBWork() As SqlConnection
+        Get
+            Return mvarDBWork
+        End Get
+        Set(ByVal Value As SqlConnection)
+            mvarDBWork = Value
+        End Set
+    End Property
+
+    Public Property ACCWork() As OleDb.OleDbConnection
+        Get
+            Return mvarACCWork
+        End Get
+        Set(ByVal Value As OleDb.OleDbConnection)
+            mvarACCWork = Value
+        End Set
+    End Property
+
+    Public Property TableName() As String
+        Get
+            Return mvarTableName
+        End Get
+        Set(ByVal Value As String)
+            mvarTableName = Value
+        End Set
+    End Property
+
+    Public Property DataIOMethod() As BNHDatabeseIOMethod
+        Get
+            Return mvarDataIOMethod
+        End Get
+        Set(ByVal Value As BNHDatabeseIOMethod)
+            mvarDataIOMethod = Value
+        End Set
+    End Property
+
+    Public Property Title() As String
+        Get
+            Return mvarTitle
+        End Get
+        Set(ByVal Value As String)
+            mvarTitle = Value
+        End Set
+    End Property
+
+    Public Property ReportFileName() As String
+        Get
+            Return mvarReportFileName
+        End Get
+        Set(ByVal Value As String)
+            mvarReportFileName = Value
+        End Set
+    End Property
+
+    Public Property IsReadOnly() As Boolean
+        Get
+            Return mvarIsReadOnly
+        End Get
+        Set(ByVal Value As Boolean)
+            mvarIsReadOnly = Value
+        End Set
+    End Property
+
+    Public Overridable Function Load() As Boolean
+        Return False
+    End Function
+
+    Public Overridable Function Load(ByRef IsAccess As Boolean) As Boolean
+        Return False
+    End Function
+
+    Public Overridable Function Save() As Boolean
+        Return False
+    End Function
+
+    Public Overridable Function Save(ByRef IsAccess As Boolean) As Boolean
+        Return False
+    End Function
+
+    Public Overridable Function Delete() As Boolean
+        Return False
+    End Function
+
+    Public Overridable Function Delete(ByRef IsAccess As Boolean) As Boolean
+        Return False
+    End Function
+End Class

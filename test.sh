@@ -7,7 +7,7 @@ export MONO_IOMAP=all
 dotnet build HotelManagement.slnx -nologo -v q -clp:ErrorsOnly || exit 1
 out=tests/HotelTests/bin/Debug/net48
 log=$(mktemp)
-xvfb-run -a mono "$out/xunit.console.exe" "$out/HotelTests.dll" -noshadow 2>&1 | tee "$log"
+bash database/with-database.sh "$out/BHM05.INI" xvfb-run -a mono "$out/xunit.console.exe" "$out/HotelTests.dll" -noshadow 2>&1 | tee "$log"
 rc=${PIPESTATUS[0]}
 summary=$(grep -E 'Total: [0-9]+' "$log" | tail -1)
 rm -f "$log"

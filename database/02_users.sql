@@ -44,3 +44,9 @@ CREATE FUNCTION BS_DMUC_NguoiDung_Delete(mvarID int) RETURNS void LANGUAGE sql A
 $$ DELETE FROM BS_DMUC_NguoiDung WHERE ID = mvarID $$;
 CREATE FUNCTION BS_DMUC_NguoiDung_Delete_ByParent(mvarUserName text) RETURNS void LANGUAGE sql AS
 $$ DELETE FROM BS_DMUC_NguoiDung WHERE UserName = mvarUserName $$;
+
+-- The first start: an administrators' group and one administrator, user "admin" with password
+-- "admin" (stored DES-encrypted, as BSNguoiDung.Save stores it).
+INSERT INTO BS_DMUC_Nhom (GroupName, Description, CapDo, GroupCode) VALUES ('Administrators', 'Quản trị', 1, 'ADMIN');
+INSERT INTO BS_DMUC_NguoiDung (UserName, Password, Description, Nhom, CapDo, OpenTime, CheckCode)
+VALUES ('admin', 'O5jhaVCHmf8=', 'Administrator', 1, 1, 0, '');

@@ -1,12 +1,12 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 
-Imports BLData60.ZENLETECEnumData
+Imports BLData60.BNHEnumData
 Imports BLData60.BNHGModule
 Imports BLData60.ZENLETECFunctions
 
 Public Class BSColNguoiDung
-    Inherits BLData60.ZENLETECBaseDataClass
+    Inherits BLData60.BNHBaseDataClass
     Implements IEnumerable
 
 
@@ -86,17 +86,17 @@ Public Class BSColNguoiDung
                 tmpPwd = IIf(Not IsDBNull(mRow(2)), mRow(2), "")
                 tmpDesc = IIf(Not IsDBNull(mRow(3)), mRow(3), "")
                 tmpCrypto = New BSSymmCrypto
-                tmpCrypto.SetProviderEnum(BSSymmCrypto.SymmProvEnum.DES)
+                tmpCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If Me.mvarIsCrytoUserName Then
 
-                    mObj.UserName = tmpCrypto.Decrypting(tmpUName, "856N0")
-                    mObj.Description = tmpCrypto.Decrypting(tmpDesc, "856N0")
+                    mObj.UserName = tmpCrypto.Decrypting(tmpUName, KEY_CRYT)
+                    mObj.Description = tmpCrypto.Decrypting(tmpDesc, KEY_CRYT)
                 Else
 
                     mObj.UserName = tmpUName
                     mObj.Description = tmpDesc
                 End If
-                mObj.Password = tmpCrypto.Decrypting(tmpPwd, "856N0")
+                mObj.Password = tmpCrypto.Decrypting(tmpPwd, KEY_CRYT)
 
                 mObj.Nhom.ID = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
                 .CapDo = IIf(Not IsDBNull(mRow(5)), mRow(5), 0)
@@ -128,17 +128,17 @@ Public Class BSColNguoiDung
                 tmpPwd = IIf(Not IsDBNull(mRow(2)), mRow(2), "")
                 tmpDesc = IIf(Not IsDBNull(mRow(3)), mRow(3), "")
                 tmpCrypto = New BSSymmCrypto
-                tmpCrypto.SetProviderEnum(BSSymmCrypto.SymmProvEnum.DES)
+                tmpCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If Me.mvarIsCrytoUserName Then
 
-                    mObj.UserName = tmpCrypto.Decrypting(tmpUName, "856N0")
-                    mObj.Description = tmpCrypto.Decrypting(tmpDesc, "856N0")
+                    mObj.UserName = tmpCrypto.Decrypting(tmpUName, KEY_CRYT)
+                    mObj.Description = tmpCrypto.Decrypting(tmpDesc, KEY_CRYT)
                 Else
 
                     mObj.UserName = tmpUName
                     mObj.Description = tmpDesc
                 End If
-                mObj.Password = tmpCrypto.Decrypting(tmpPwd, "856N0")
+                mObj.Password = tmpCrypto.Decrypting(tmpPwd, KEY_CRYT)
 
                 mObj.Nhom.ID = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
                 .CapDo = IIf(Not IsDBNull(mRow(5)), mRow(5), 0)
@@ -239,9 +239,9 @@ Public Class BSColNguoiDung
             iEnum = mCol.GetEnumerator
             While iEnum.MoveNext
                 mObj = CType(iEnum.Value, BSNguoiDung)
-                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.ViaStore Then
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ViaStore Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.ViaCode Then
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.ViaCode Then
                     mObj.Delete()
                 End If
             End While
@@ -260,9 +260,9 @@ Public Class BSColNguoiDung
             iEnum = mCol.GetEnumerator
             While iEnum.MoveNext
                 mObj = CType(iEnum.Value, BSNguoiDung)
-                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.ViaStore Then
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ViaStore Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.ViaCode Then
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.ViaCode Then
                     mObj.Save()
                 End If
             End While

@@ -306,10 +306,10 @@ Public Class BSNguoiDung
                 nSymCrypto = New BSSymmCrypto
                 nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If mvarIsCrytoUserName Then
-                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, "<SECURITY_KEY>")
-                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, "<SECURITY_KEY>")
+                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, KEY_CRYT)
+                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, KEY_CRYT)
                 End If
-                mvarPassword = nSymCrypto.Decrypting(mvarPassword, "<SECURITY_KEY>")
+                mvarPassword = nSymCrypto.Decrypting(mvarPassword, KEY_CRYT)
 
             End If
             reader.Close()
@@ -357,10 +357,10 @@ Public Class BSNguoiDung
                 nSymCrypto = New BSSymmCrypto
                 nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If mvarIsCrytoUserName Then
-                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, "<SECURITY_KEY>")
-                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, "<SECURITY_KEY>")
+                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, KEY_CRYT)
+                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, KEY_CRYT)
                 End If
-                mvarPassword = nSymCrypto.Decrypting(mvarPassword, "<SECURITY_KEY>")
+                mvarPassword = nSymCrypto.Decrypting(mvarPassword, KEY_CRYT)
 
             End If
             reader.Close()
@@ -401,13 +401,13 @@ Public Class BSNguoiDung
         nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
 
         If mvarIsCrytoUserName Then
-            sUserName = nSymCrypto.Encrypting(mvarUserName, "<SECURITY_KEY>")
-            sDescription = nSymCrypto.Encrypting(mvarDescription, "<SECURITY_KEY>")
+            sUserName = nSymCrypto.Encrypting(mvarUserName, KEY_CRYT)
+            sDescription = nSymCrypto.Encrypting(mvarDescription, KEY_CRYT)
         Else
             sUserName = mvarUserName
             sDescription = mvarDescription
         End If
-        sPassword = nSymCrypto.Encrypting(mvarPassword, "<SECURITY_KEY>")
+        sPassword = nSymCrypto.Encrypting(mvarPassword, KEY_CRYT)
 
         cmd.Parameters.AddWithValue("@mvarUserName", sUserName)
         cmd.Parameters.AddWithValue("@mvarPassword", sPassword)
@@ -451,13 +451,13 @@ Public Class BSNguoiDung
         nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
 
         If mvarIsCrytoUserName Then
-            sUserName = nSymCrypto.Encrypting(mvarUserName, "<SECURITY_KEY>")
-            sDescription = nSymCrypto.Encrypting(mvarDescription, "<SECURITY_KEY>")
+            sUserName = nSymCrypto.Encrypting(mvarUserName, KEY_CRYT)
+            sDescription = nSymCrypto.Encrypting(mvarDescription, KEY_CRYT)
         Else
             sUserName = mvarUserName
             sDescription = mvarDescription
         End If
-        sPassword = nSymCrypto.Encrypting(mvarPassword, "<SECURITY_KEY>")
+        sPassword = nSymCrypto.Encrypting(mvarPassword, KEY_CRYT)
 
         cmd.Parameters.AddWithValue("@mvarUserName", sUserName)
         cmd.Parameters.AddWithValue("@mvarPassword", sPassword)
@@ -897,7 +897,7 @@ Public Class BSNguoiDung
             nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
 
             Dim sUserName As String
-            sUserName = nSymCrypto.Encrypting(UserName, "<SECURITY_KEY>")
+            sUserName = nSymCrypto.Encrypting(UserName, KEY_CRYT)
 
             sSql = "SELECT UserName FROM " & TableName & " WHERE UserName=@UserName"
             cmd.CommandText = sSql
@@ -934,7 +934,7 @@ Public Class BSNguoiDung
                     If mvarIsCrytoUserName Then
                         nSymCrypto = New BSSymmCrypto
                         nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
-                        mvarUserName = nSymCrypto.Encrypting(.txtUserName.Text.Trim, "<SECURITY_KEY>")
+                        mvarUserName = nSymCrypto.Encrypting(.txtUserName.Text.Trim, KEY_CRYT)
                     Else
                         mvarUserName = .txtUserName.Text.Trim
                     End If
@@ -946,13 +946,11 @@ Public Class BSNguoiDung
                         Else
                             MessageBox.Show("Mật khẩu không hợp lệ!", "LogIn", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             mvarPassword = ""
-                            .txtUserName.Select()
-                            .ShowDialog()
+                            LogIn = Me.LogIn()
                         End If
                     Else
                         MessageBox.Show("Không tìm thấy người dùng này!", "LogIn", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        .txtUserName.Select()
-                        .ShowDialog()
+                        LogIn = Me.LogIn()
                     End If
                 Else
                     LogIn = False
@@ -983,7 +981,7 @@ Public Class BSNguoiDung
                         If mvarIsCrytoUserName Then
                             nSymCrypto = New BSSymmCrypto
                             nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
-                            mvarUserName = nSymCrypto.Encrypting(.txtUserName.Text.Trim, "<SECURITY_KEY>")
+                            mvarUserName = nSymCrypto.Encrypting(.txtUserName.Text.Trim, KEY_CRYT)
                         Else
                             mvarUserName = .txtUserName.Text.Trim
                         End If
@@ -1041,15 +1039,15 @@ Public Class BSNguoiDung
                 mvarDescription = IIf(reader.IsDBNull(3), "", reader.GetValue(3))
                 mvarNhom.ID = IIf(reader.IsDBNull(4), 0, reader.GetValue(4))
                 mvarCapDo = IIf(reader.IsDBNull(5), 0, reader.GetValue(5))
-
-
+                mvarOpenTime = IIf(reader.IsDBNull(6), 0, reader.GetValue(6))
+                mvarCheckCode = IIf(reader.IsDBNull(7), "", reader.GetValue(7))
                 nSymCrypto = New BSSymmCrypto
                 nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If mvarIsCrytoUserName Then
-                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, "<SECURITY_KEY>")
-                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, "<SECURITY_KEY>")
+                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, KEY_CRYT)
+                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, KEY_CRYT)
                 End If
-                mvarPassword = nSymCrypto.Decrypting(mvarPassword, "<SECURITY_KEY>")
+                mvarPassword = nSymCrypto.Decrypting(mvarPassword, KEY_CRYT)
 
             End If
             reader.Close()
@@ -1091,10 +1089,10 @@ Public Class BSNguoiDung
                 nSymCrypto = New BSSymmCrypto
                 nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
                 If mvarIsCrytoUserName Then
-                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, "<SECURITY_KEY>")
-                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, "<SECURITY_KEY>")
+                    mvarUserName = nSymCrypto.Decrypting(mvarUserName, KEY_CRYT)
+                    mvarDescription = nSymCrypto.Decrypting(mvarDescription, KEY_CRYT)
                 End If
-                mvarPassword = nSymCrypto.Decrypting(mvarPassword, "<SECURITY_KEY>")
+                mvarPassword = nSymCrypto.Decrypting(mvarPassword, KEY_CRYT)
 
             End If
             reader.Close()

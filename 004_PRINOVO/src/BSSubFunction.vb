@@ -2,15 +2,15 @@ Imports BLData60.BNHEnumData
 
 Public Class BSSubFunction
     ''KEY ENCRYT/DECRYTING
-    Public Const KEY_CRYT As String = "YOUR_CRYPT_KEY"
+    Public Const KEY_CRYT As String = mLib.KEY_CRYT
     Public Shared Function Decrypting(ByRef Value As String) As Boolean
         Dim pCrypt As New BSSymmCrypto
-        pCrypt.SetProvider(BSSymmCrypto.SymmProvEnum.DES)
+        pCrypt.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
         Value = pCrypt.Decrypting(Value, KEY_CRYT)
     End Function
     Public Shared Function Encrypting(ByRef Value As String) As Boolean
         Dim pCrypt As New BSSymmCrypto
-        pCrypt.SetProvider(BSSymmCrypto.SymmProvEnum.DES)
+        pCrypt.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
         Value = pCrypt.Encrypting(Value, KEY_CRYT)
     End Function
 

@@ -80,38 +80,38 @@ Public Class frmListviewBS
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     ' The "/" gives a Double that is rounded to Integer with banker's rounding.
                     ' With a width of 541 this gives 68, 203, 203 and 68.
-                    Me.lvListview.Columns.Add("User Name", lWidth / 8, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Actions", 3 * lWidth / 8, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Table", 3 * lWidth / 8, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("ObjectID", lWidth / 8, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("User Name", CInt(lWidth / 8), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Actions", CInt(3 * lWidth / 8), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Table", CInt(3 * lWidth / 8), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("ObjectID", CInt(lWidth / 8), HorizontalAlignment.Left)
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassNguoiDung
                     ' With a width of 541 this gives 180, 331 and 180, which is 691 in all, wider
                     ' than the list, so this view scrolls sideways.
-                    Me.lvListview.Columns.Add("Tên", 2 * lWidth / 6, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Mô tả", 4 * lWidth / 6 - 30, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Nhóm", 2 * lWidth / 6, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Tên", CInt(2 * lWidth / 6), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Mô tả", CInt(4 * lWidth / 6 - 30), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Nhóm", CInt(2 * lWidth / 6), HorizontalAlignment.Left)
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
-                    Me.lvListview.Columns.Add("Mã", lWidth / 5, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Tên", lWidth / 5, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Ghi chú", 3 * lWidth / 5 - 10, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Mã", CInt(lWidth / 5), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Tên", CInt(lWidth / 5), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Ghi chú", CInt(3 * lWidth / 5 - 10), HorizontalAlignment.Left)
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassNhom
-                    Me.lvListview.Columns.Add("Mã nhóm", lWidth / 6, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Tên nhóm", lWidth / 6, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Mã nhóm", CInt(lWidth / 6), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Tên nhóm", CInt(lWidth / 6), HorizontalAlignment.Left)
                     ' CInt rounds half to even: 3 * 541 / 6 is 270.5, which gives 270, minus 5 is
                     ' 265. The last column is 90 - 5 = 85.
                     Me.lvListview.Columns.Add("Mô tả", CInt(3 * lWidth / 6) - 5, HorizontalAlignment.Left)
                     Me.lvListview.Columns.Add("Cấp độ", CInt(lWidth / 6) - 5, HorizontalAlignment.Left)
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNguoiDung
-                    Me.lvListview.Columns.Add("Mã", lWidth / 4, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Mã", CInt(lWidth / 4), HorizontalAlignment.Left)
                     Me.lvListview.Columns.Add("Tên", CInt(2 * lWidth / 4) - 5, HorizontalAlignment.Left)
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNhom
-                    Me.lvListview.Columns.Add("Mã", lWidth / 4, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Mã", CInt(lWidth / 4), HorizontalAlignment.Left)
                     Me.lvListview.Columns.Add("Tên", CInt(2 * lWidth / 4) - 5, HorizontalAlignment.Left)
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassThoiGianTruyNhap
-                    Me.lvListview.Columns.Add("Tên", lWidth / 6, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("Nhóm", lWidth / 6, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("LogIn", 2 * lWidth / 6, HorizontalAlignment.Left)
-                    Me.lvListview.Columns.Add("LogOut", 2 * lWidth / 6, HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Tên", CInt(lWidth / 6), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("Nhóm", CInt(lWidth / 6), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("LogIn", CInt(2 * lWidth / 6), HorizontalAlignment.Left)
+                    Me.lvListview.Columns.Add("LogOut", CInt(2 * lWidth / 6), HorizontalAlignment.Left)
             End Select
             Return True
         Catch ex As Exception

@@ -1,0 +1,67 @@
+Imports System.Data.SqlClient
+
+''' <summary>The rights of one user (BS_DMUC_QuyenNguoiDung) or one group (BS_DMUC_QuyenNhom).</summary>
+Public Class BSColPhanQuyenNguoiDung
+    Inherits BLData60.BNHBaseDataClass
+    Implements IEnumerable
+    Private ReadOnly mCol As New SortedList
+
+    Public Sub New(ByVal Table As String)
+        TableName = Table
+    End Sub
+
+    Public Sub Add(ByVal mObj As BSPhanQuyenNguoiDung)
+        mCol.Add(mObj.Count, mObj)
+    End Sub
+
+    Public Sub Remove(ByVal mObj As BSPhanQuyenNguoiDung)
+        mCol.Remove(mObj.Count)
+    End Sub
+
+    Public Sub RemoveAll()
+        mCol.Clear()
+    End Sub
+
+    Public ReadOnly Property Count() As Integer
+        Get
+            Return mCol.Count
+        End Get
+    End Property
+
+    ''' <summary>The right at position nPos, in the order the rights were added.</summary>
+    Default Public ReadOnly Property Item(ByVal nPos As Integer) As BSPhanQuyenNguoiDung
+        Get
+            Return mCol.GetByIndex(nPos)
+        End Get
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return mCol.Values.GetEnumerator
+    End Function
+
+    ''' <summary>Loads the rights of the user or group ParentID (its rows: ID, parent, right, code, name).</summary>
+    Public Function LoadByParent(ByVal ParentID As Integer) As Boolean
+        Dim cmd As New SqlCommand(TableName & "_Load_ByParent", DBWork)
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Parameters.AddWithValue("@mvarParent", ParentID)
+        mCol.Clear()
+        Using reader = cmd.ExecuteReader()
+            While reader.Read()
+                Dim mObj As New BSPhanQuyenNguoiDung(TableName) With {.DBWork = DBWork, .DataIOMethod = DataIOMethod, .ID = reader.GetValue(0)}
+                mObj.Quyen.ID = reader.GetValue(2)
+                mObj.Quyen.Ma = If(reader.IsDBNull(3), "", reader.GetValue(3))
+                mObj.Quyen.Ten = If(reader.IsDBNull(4), "", reader.GetValue(4))
+                Add(mObj)
+            End While
+        End Using
+        Return True
+    End Function
+
+    Public Function ShowToListViewQuyen(ByVal Lv As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
+        Lv.Items.Clear()
+        For Each mObj As BSPhanQuyenNguoiDung In mCol.Values
+            mObj.ShowToListView(Lv)
+        Next
+        Return True
+    End Function
+End Class

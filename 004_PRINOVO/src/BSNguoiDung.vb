@@ -896,8 +896,8 @@ Public Class BSNguoiDung
             nSymCrypto = New BSSymmCrypto
             nSymCrypto.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
 
-            Dim sUserName As String
-            sUserName = nSymCrypto.Encrypting(UserName, KEY_CRYT)
+            Dim sUserName As String = UserName
+            If mvarIsCrytoUserName Then sUserName = nSymCrypto.Encrypting(UserName, KEY_CRYT)
 
             sSql = "SELECT UserName FROM " & TableName & " WHERE UserName=@UserName"
             cmd.CommandText = sSql

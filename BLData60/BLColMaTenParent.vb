@@ -39,14 +39,7 @@ Public Class BLColMaTenParent
         Try
             Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim rows As New List(Of Object())
-            Using reader = cmd.ExecuteReader()
-                While reader.Read()
-                    Dim values(reader.FieldCount - 1) As Object
-                    reader.GetValues(values)
-                    rows.Add(values)
-                End While
-            End Using
+            Dim rows = ReadRows(cmd)
             mCol.Clear()
             Dim byID As New Dictionary(Of Integer, BLMaTenParent)
             For Each row In rows

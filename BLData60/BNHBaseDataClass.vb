@@ -84,6 +84,19 @@ Public Class BNHBaseDataClass
         End Set
     End Property
 
+    ''' <summary>Runs the command and reads every row of its result into an array of the row's values.</summary>
+    Protected Shared Function ReadRows(ByVal cmd As SqlCommand) As List(Of Object())
+        Dim rows As New List(Of Object())
+        Using reader = cmd.ExecuteReader()
+            While reader.Read()
+                Dim values(reader.FieldCount - 1) As Object
+                reader.GetValues(values)
+                rows.Add(values)
+            End While
+        End Using
+        Return rows
+    End Function
+
     Public Overridable Function Load() As Boolean
         Return False
     End Function

@@ -40,16 +40,9 @@ Public Class BSColNhom
 
     Public Function LoadAll() As Boolean
         Dim mCom As New SqlCommand(TableName & "_Load_All", DBWork)
-        Dim oRows As New ArrayList
         Try
             mCom.CommandType = CommandType.StoredProcedure
-            Using mRw As SqlDataReader = mCom.ExecuteReader
-                While mRw.Read
-                    Dim oValues(mRw.FieldCount - 1) As Object
-                    mRw.GetValues(oValues)
-                    oRows.Add(oValues)
-                End While
-            End Using
+            Dim oRows = ReadRows(mCom)
             mCol.Clear()
             For Each mRow As Object() In oRows
                 Dim mObj As New BSNhom(TableName)

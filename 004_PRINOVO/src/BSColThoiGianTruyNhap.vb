@@ -24,16 +24,8 @@ Public Class BSColThoiGianTruyNhap
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
         cmd.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
-        Dim rows As New List(Of Object())
-        Using reader = cmd.ExecuteReader()
-            While reader.Read()
-                Dim values(reader.FieldCount - 1) As Object
-                reader.GetValues(values)
-                rows.Add(values)
-            End While
-        End Using
         mCol.Clear()
-        For Each row In rows
+        For Each row In ReadRows(cmd)
             Dim mObj As New BSThoiGianTruyNhap(TableName) With {.DBWork = DBWork, .DataIOMethod = DataIOMethod, .Title = Title,
                 .ID = row(0), .LogIn = If(IsDBNull(row(2)), Nothing, row(2)), .LogOut = If(IsDBNull(row(3)), Nothing, row(3))}
             mObj.UserName.DBWork = DBWork

@@ -9,6 +9,8 @@ Public Module Program
     Public DBWork As SqlConnection
     Public Const DataIO As BNHDatabeseIOMethod = BNHDatabeseIOMethod.SQLServer
     Public UserLogin As PRINOVO.BSNguoiDung
+    ''' <summary>The access time of UserLogin, written at log-in and completed at log-out.</summary>
+    Public Access As PRINOVO.BSThoiGianTruyNhap
 
     ''' <summary>Opens the connection that BHM05.INI names; Nothing when the file cannot be read.</summary>
     Public Function OpenDatabase(ByVal Ini As SyviVex.BLHotelINI) As SqlConnection
@@ -35,6 +37,20 @@ Public Module Program
         End If
         UserLogin = New PRINOVO.BSNguoiDung With {.DBWork = DBWork, .DataIOMethod = DataIO}
         If Not UserLogin.LogIn() Then Return
+        RecordAccess(True)
         Application.Run(New frmMain)
+        RecordAccess(False)
+    End Sub
+
+    ''' <summary>Stores UserLogin's log-in (a new access time) or its log-out, at the server's time.</summary>
+    Public Sub RecordAccess(ByVal bLogIn As Boolean)
+        Dim mDate As Date
+        BSHotelSercurity.BSHSubFunctions.GetServeDate(mDate, DBWork)
+        If bLogIn Then
+            Access = New PRINOVO.BSThoiGianTruyNhap("BS_DATA_ThoiGianTruyNhap") With {.DBWork = DBWork, .DataIOMethod = DataIO, .UserName = UserLogin, .LogIn = mDate}
+        Else
+            Access.LogOut = mDate
+        End If
+        Access.Save()
     End Sub
 End Module

@@ -16,7 +16,18 @@ Public Class frmMain
             Entry("Danh sách người dùng", AddressOf ShowUsers),
             Entry("Nhập người dùng", Sub() NewUsers().InputData("Người dùng")),
             Entry("Danh sách nhóm", Sub() LoadedGroups().UpdateData(UserLogin, Me)),
-            Entry("Nhập nhóm", Sub() NewGroups().InputData("Nhóm"))})
+            Entry("Nhập nhóm", Sub() NewGroups().InputData("Nhóm")),
+            Entry("Danh sách quyền", AddressOf ShowRights),
+            Entry("Phân quyền người dùng", Sub() BSHSubFunctions.SetPermissionUser(UserLogin, DBWork, DataIO)),
+            Entry("Phân quyền nhóm", Sub() BSHSubFunctions.SetPermissionGroup(UserLogin, DBWork, DataIO)),
+            Entry("Thời gian truy nhập", Sub() Ask("Thời gian truy nhập", Sub(d1, d2, v) PRINOVO.BSSubFunction.ShowSpyTracerTime(DBWork, DataIO, d1, d2, Me)))})
+        AddMenu("&Theo dõi", {
+            Entry("Actions in a date range", Sub() Ask("Actions", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(DBWork, DataIO, d1, d2, Me))),
+            Entry("Actions of one kind", Sub() Ask("Action code", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
+            Entry("Actions of one user", AddressOf ShowUserActions),
+            Entry("Actions of one object", Sub() Ask("Object ID", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerObjectID(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
+            Entry("All actions of one object", Sub() Ask("Object ID", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerObjectID(CInt(v), DBWork, DataIO, Me), "", False)),
+            Entry("Enter actions", Sub() NewActions().InputData("Actions"))})
         ShowUserInTitle()
     End Sub
 
@@ -37,7 +48,9 @@ Public Class frmMain
     Private Sub ChangeUser()
         Dim newUser As PRINOVO.BSNguoiDung = Nothing
         If UserLogin.ChangeUser(newUser) Then
+            RecordAccess(False)
             UserLogin = newUser
+            RecordAccess(True)
             ShowUserInTitle()
         End If
     End Sub
@@ -55,6 +68,47 @@ Public Class frmMain
         groups.LoadAll()
         Return groups
     End Function
+
+    Private Function NewActions() As BSColTheoDoiHanhDong
+        Return New BSColTheoDoiHanhDong With {.DBWork = DBWork, .DataIOMethod = DataIO}
+    End Function
+
+    Private Sub ShowRights()
+        Dim rights As New BLData60.BLColMaTenParent("BS_DMUC_Quyen") With {.DBWork = DBWork, .DataIOMethod = DataIO}
+        rights.LoadAll()
+        PRINOVO.BSSubFunction.UpdateDataRights(rights, Me)
+    End Sub
+
+    Private Sub ShowUserActions()
+        Dim users = NewUsers()
+        users.LoadAll()
+        Ask("User", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CType(v, PRINOVO.BSNguoiDung), DBWork, DataIO, d1, d2, Me), users)
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a date range (today from 00:00 to 23:59 unless changed) and, when Value is given, one
+    ''' more value: a user picked from Value's users, or a number typed when Value is a String. Runs
+    ''' Job with them on OK.
+    ''' </summary>
+    Private Sub Ask(ByVal Caption As String, ByVal Job As Action(Of Date, Date, Object), Optional ByVal Value As Object = Nothing, Optional ByVal bDates As Boolean = True)
+        Dim frm As New Form With {.Text = Caption, .FormBorderStyle = FormBorderStyle.FixedDialog, .ClientSize = New Size(320, 140)}
+        Dim txtFrom As New TextBox With {.Text = Today.ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 10, 200, 23), .Enabled = bDates}
+        Dim txtTo As New TextBox With {.Text = Today.AddDays(1).AddMinutes(-1).ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 40, 200, 23), .Enabled = bDates}
+        Dim cboValue As New ComboBox With {.Bounds = New Rectangle(110, 70, 200, 23), .Visible = Value IsNot Nothing}
+        If TypeOf Value Is PRINOVO.BSColNguoiDung Then
+            cboValue.DropDownStyle = ComboBoxStyle.DropDownList
+            Value.ShowToComboBox(cboValue)
+        End If
+        Dim cmdOk As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Bounds = New Rectangle(230, 105, 80, 25)}
+        frm.Controls.AddRange({New Label With {.Text = "Từ", .Location = New Point(10, 13)}, txtFrom,
+                               New Label With {.Text = "Đến", .Location = New Point(10, 43)}, txtTo,
+                               New Label With {.Text = Caption, .Location = New Point(10, 73), .Visible = Value IsNot Nothing}, cboValue, cmdOk})
+        frm.AcceptButton = cmdOk
+        If frm.ShowDialog(Me) = DialogResult.OK Then
+            Job(CDate(txtFrom.Text), CDate(txtTo.Text), If(cboValue.SelectedItem, cboValue.Text))
+        End If
+        frm.Dispose()
+    End Sub
 
     Private Sub ShowUsers()
         Dim users = NewUsers()

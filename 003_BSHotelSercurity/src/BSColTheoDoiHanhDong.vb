@@ -740,7 +740,7 @@ Public Class BSColTheoDoiHanhDong
 
         Try
             ' Get data from DBServer to collection
-            CommandLoadByNgayThang = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangActionID"
+            CommandLoadByNgayThang = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangObjectID"
             cmd.CommandText = CommandLoadByNgayThang
             cmd.Connection = Me.DBWork
             cmd.Parameters.Add("@mvarNgayDau", NgayDau)

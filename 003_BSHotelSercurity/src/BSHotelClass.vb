@@ -392,6 +392,16 @@ Public Class BSHotelEnumConst
 
 End Class
 
+''' <summary>The action codes that SyviVex records, by the names it uses.</summary>
+Public Enum BSActionEnum
+    UpdateTTMayIn = BSHotelEnumConst.SystemActionID.ChangeSystemOption
+End Enum
+
+''' <summary>The table codes that SyviVex records, by the names it uses.</summary>
+Public Enum BSTable
+    TuyChon = BSHotelEnumConst.SystemTableID.DMUC_CHTuyChon
+End Enum
+
 
 ''' <summary>
 ''' Shared helpers that load logged actions or permission data and open the matching form. Each
@@ -415,7 +425,7 @@ Public Class BSHSubFunctions
                 With frmListviewBS
                     ' With no MDI parent, the list opens as a separate top-level window.
                     If Not frmMDI Is Nothing Then .MdiParent = frmMDI
-                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.TheoDoiHanhDong
+                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     ' The dates are joined as text using the current culture's date format, so the
                     ' title's look depends on the machine's regional settings.
                     .Text = "Action List Form: " & NgayDau & " To: " & NgayCuoi & "   -   Total Actions: " & colTheoDoiHanhDong.Count
@@ -447,7 +457,7 @@ Public Class BSHSubFunctions
                 Dim frmListviewBS As New frmListviewBS()
                 With frmListviewBS
                     If Not frmMDI Is Nothing Then .MdiParent = frmMDI
-                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.TheoDoiHanhDong
+                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     .Text = "Action of Object Form: " & NgayDau & " To: " & NgayCuoi & "   -   Total Actions: " & colTheoDoiHanhDong.Count
                     .mColActions = colTheoDoiHanhDong
                     .ShowCollectionToListview(False)
@@ -474,7 +484,7 @@ Public Class BSHSubFunctions
                 Dim frmListviewBS As New frmListviewBS()
                 With frmListviewBS
                     If Not frmMDI Is Nothing Then .MdiParent = frmMDI
-                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.TheoDoiHanhDong
+                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     .Text = "Action of Object: " & ObjectID & "   -   Total Actions: " & colTheoDoiHanhDong.Count
 
                     .mColActions = colTheoDoiHanhDong
@@ -502,7 +512,7 @@ Public Class BSHSubFunctions
                 Dim frmListviewBS As New frmListviewBS()
                 With frmListviewBS
                     If Not frmMDI Is Nothing Then .MdiParent = frmMDI
-                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.TheoDoiHanhDong
+                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     .Text = "Action List Form: " & NgayDau & " To: " & NgayCuoi & "   -   Total Actions: " & colTheoDoiHanhDong.Count
                     .mColActions = colTheoDoiHanhDong
                     .ShowCollectionToListview(False)
@@ -530,7 +540,7 @@ Public Class BSHSubFunctions
                 Dim frmListviewBS As New frmListviewBS()
                 With frmListviewBS
                     If Not frmMDI Is Nothing Then .MdiParent = frmMDI
-                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.TheoDoiHanhDong
+                    .TypeClass = PRINOVO.BSSubFunction.TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
                     ' This title is built in Vietnamese, unlike the English titles of the other
                     ' overloads.
                     .Text = "Danh sách Action của " & mObj.UserName & "  từ: " & NgayDau & " đến: " & NgayCuoi & _

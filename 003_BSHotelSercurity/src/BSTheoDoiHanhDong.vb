@@ -364,8 +364,8 @@ Public Class BSTheoDoiHanhDong
     End Sub
     ''' <summary>
     ''' Adds a row to a ListView for this entry, or fills a given ListViewItem. The number of
-    ''' columns decides which fields appear: 1 user name, 2 adds action, 3 adds table, 4 adds date,
-    ''' 5 adds object ID. Any other count leaves the row blank except for Tag.
+    ''' columns decides which fields appear: 1 user name, 2 adds action, 3 adds table, 4 adds object
+    ''' ID, 5 adds date and object ID. Any other count leaves the row blank except for Tag.
     ''' </summary>
     Public Overridable Overloads Function ShowToListView(ByRef Lv As Object) As Boolean
         Dim LvMe As ListView
@@ -405,7 +405,7 @@ Public Class BSTheoDoiHanhDong
                         .Text = Parent.UserName
                         .SubItems(1).Text = ActionShow
                         .SubItems(2).Text = TableShow
-                        .SubItems(3).Text = mvarNgayThang
+                        .SubItems(3).Text = mvarObjectID
                     Case 5
                         .Text = Parent.UserName
                         .SubItems(1).Text = ActionShow
@@ -457,7 +457,7 @@ Public Class BSTheoDoiHanhDong
                         .Text = Parent.UserName
                         .SubItems(1).Text = ActionShow
                         .SubItems(2).Text = TableShow
-                        .SubItems(3).Text = mvarNgayThang
+                        .SubItems(3).Text = mvarObjectID
                     Case 5
                         .Text = Parent.UserName
                         .SubItems(1).Text = ActionShow

@@ -59,7 +59,7 @@ Friend Class frmTheoDoiHoatDong
     End Property
 
     Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
-        Dim iRet As Short
+        Dim iRet As Boolean
 
         If Not CheckValid() Then
             Exit Sub
@@ -78,6 +78,8 @@ Friend Class frmTheoDoiHoatDong
 
             'Neu la nhap lieu thi lưu giữ liệu
             If mvarIsSaveInput = True Then
+                ' An action entered by hand is dated by the server, as the recorded ones are.
+                BSHSubFunctions.GetServeDate(mvarObjCurrent.NgayThang, mvarCol.DBWork)
                 iRet = mvarObjCurrent.Save
             End If
             ' This is added to Col even when IsSaveInput is False, so copied entries appear in the

@@ -57,6 +57,22 @@ Public Class BSColPhanQuyenNguoiDung
         Return True
     End Function
 
+    ''' <summary>Stores these rights as all the rights of mOwner (a user or a group): its old rows go first.</summary>
+    Public Function SaveByParent(ByVal mOwner As Object) As Boolean
+        Dim cmd As New SqlCommand(TableName & "_Delete_ByParent", DBWork)
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Parameters.AddWithValue("@mvarParent", mOwner.ID)
+        cmd.ExecuteNonQuery()
+        For Each mObj As BSPhanQuyenNguoiDung In mCol.Values
+            mObj.Parent = mOwner
+            mObj.ID = 0
+            mObj.TableName = TableName
+            mObj.DBWork = DBWork
+            mObj.Save()
+        Next
+        Return True
+    End Function
+
     Public Function ShowToListViewQuyen(ByVal Lv As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
         Lv.Items.Clear()
         For Each mObj As BSPhanQuyenNguoiDung In mCol.Values

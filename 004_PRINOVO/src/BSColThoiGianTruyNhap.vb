@@ -36,6 +36,23 @@ Public Class BSColThoiGianTruyNhap
         Return True
     End Function
 
+    ''' <summary>Opens frmThoiGianTruyNhap in input mode: each OK saves one access time and clears the form.</summary>
+    Public Function InputData(Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True) As Boolean
+        Dim frm As New frmThoiGianTruyNhap
+        With frm
+            .InputData = True
+            .IsSaveInput = bIsSaveInput
+            .Col = Me
+            .mObject = New BSThoiGianTruyNhap(TableName) With {.DBWork = DBWork, .DataIOMethod = DataIOMethod}
+            .mObject.SetControlToObject(frm)
+            If Trim(frmCaption) <> "" Then .Text = frmCaption
+            .PrepareControls()
+            .mObject.ShowObject()
+            InputData = (.ShowDialog() = DialogResult.OK)
+        End With
+        frm.Dispose()
+    End Function
+
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return mCol.GetEnumerator
     End Function

@@ -17,6 +17,8 @@ Public Class frmListviewBS
     Public mColNguoiDung As BSColNguoiDung
     Public mColNhom As BSColNhom
     Public mColThoiGianTN As BSColThoiGianTruyNhap
+    ''' <summary>BSHotelSercurity's action list (BSColTheoDoiHanhDong), late bound: that part references this one.</summary>
+    Public mColActions As Object
 
 #Region "Properties"
     Private mvarTypeClass As TypePhanLoaiObejctBS
@@ -143,8 +145,10 @@ Public Class frmListviewBS
         End If
         Try
             Select Case True
-                ' Action-log columns are built, but no rows are filled for this kind.
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong  'Cac doi tuong theo doi hanh dong
+                    For Each oDoiTuong As Object In Me.mColActions
+                        oDoiTuong.ShowToListView(Me.lvListview)
+                    Next
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassNguoiDung
                     Dim oDoiTuong As BSNguoiDung
                     For Each oDoiTuong In Me.mColNguoiDung
@@ -207,6 +211,16 @@ Public Class frmListviewBS
                                 oNd.ShowToListView(Me.lvListview)
                             End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
+                            For Each oQuyen As BLMaTenParent In BSSubFunction.CreateInputMaTenParent(Me.mColRights.DBWork, TypeClass, Nothing, Me.mColRights)
+                                oQuyen.ShowToListView(Me.lvListview)
+                            Next
+                        Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassThoiGianTruyNhap
+                            Dim nCount As Integer = Me.mColThoiGianTN.Count
+                            Me.mColThoiGianTN.InputData("Thời gian truy nhập")
+                            For Each oTG As BSThoiGianTruyNhap In Me.mColThoiGianTN
+                                If nCount <= 0 Then oTG.ShowToListView(Me.lvListview)
+                                nCount -= 1
+                            Next
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassNhom
                             Dim oNhom As New BSNhom
                             ' A new group likewise takes its collection's DBWork and DataIOMethod
@@ -237,6 +251,14 @@ Public Class frmListviewBS
                                 End If
                             End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
+                        Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassTheoDoiHanhDong
+                            Me.lvListview.SelectedItems(0).Tag.Show()
+                        Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassThoiGianTruyNhap
+                            Dim oTG As BSThoiGianTruyNhap = Me.lvListview.SelectedItems(0).Tag
+                            If oTG.Show() AndAlso oTG.Save() Then
+                                oTG.ShowToListView(Me.lvListview)
+                                Me.lvListview.Items.Remove(Me.lvListview.SelectedItems(0))
+                            End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassNhom
                             Dim oNhom As BSNhom = Me.lvListview.SelectedItems(0).Tag
                             If oNhom.Show("") Then

@@ -1,4 +1,4 @@
-Friend Class frmPhanQuyenNguoiDung
+Public Class frmPhanQuyenNguoiDung
     Inherits System.Windows.Forms.Form
     Private mvarColQuyenDaCo As BLData60.BLColMaTenParent
     Public Property ColQuyenDaCo() As BLData60.BLColMaTenParent
@@ -19,6 +19,13 @@ Friend Class frmPhanQuyenNguoiDung
             mvarColNguoiDung = Value
         End Set
     End Property
+
+    ''' <summary>Group mode: the combo lists ColNhom's groups and the rights are the groups' rights.</summary>
+    Public Property IsNhom As Boolean
+    Public Property ColNhom As BSColNhom
+    Public Property UserLogin As BSNguoiDung
+    ''' <summary>Every user or group picked in the combo; their rights are stored on OK.</summary>
+    Private ReadOnly mvarPicked As New ArrayList
 
     Private mvarColQuyen As BLData60.BLColMaTenParent
     Public Property ColQuyen() As BLData60.BLColMaTenParent
@@ -136,8 +143,10 @@ Friend Class frmPhanQuyenNguoiDung
             cmdOk.Enabled = False
             cmdCancel.Enabled = False
         Else
-            ' Outside input mode nothing is saved here. The caller reads the changes after the
-            ' dialog returns OK.
+            ' Outside input mode the rights of every user or group picked are stored here.
+            For Each mOwner As Object In mvarPicked
+                mOwner.Rights.SaveByParent(mOwner)
+            Next
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
 
@@ -210,7 +219,7 @@ Friend Class frmPhanQuyenNguoiDung
         Dim bRet As Boolean
         Try
             mvarColQuyen.ShowToListView(lvRightsAvaible, False)
-            mvarColNguoiDung.ShowToComboBox(cboNguoiDung)
+            If IsNhom Then ColNhom.ShowToComboBox(cboNguoiDung) Else mvarColNguoiDung.ShowToComboBox(cboNguoiDung)
             bRet = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -243,7 +252,7 @@ Friend Class frmPhanQuyenNguoiDung
                         .Quyen = mRight
                     End With
                     Me.mvarUserCurrent.Rights.Add(mUserRight)
-                    mUserRight.ShowToListViewQuyen(Me.lvQuyen)
+                    mUserRight.ShowToListView(Me.lvQuyen)
                     cmdOk.Enabled = True
                 End If
             Next
@@ -269,13 +278,14 @@ Friend Class frmPhanQuyenNguoiDung
         Return bRet
     End Function
 
-    Friend Function CreateHeaderListview() As Boolean
+    Public Function CreateHeaderListview() As Boolean
         Dim bRet As Boolean
         Dim dI As Integer
         Try
             ' The code column gets a quarter of the width and the name column the rest, less 5
             ' pixels. The Double quotient is rounded to Integer. For example, a width of 265 gives
             ' 66.25, which becomes 66, so the name column is 3*66-5 = 193.
+            If IsNhom Then lblNhom.Text = "Nhóm"
             dI = lvQuyen.Width / 4
             lvQuyen.Columns.Add("Mã", dI, HorizontalAlignment.Left)
             lvQuyen.Columns.Add("Tên", 3 * dI - 5, HorizontalAlignment.Left)
@@ -306,13 +316,14 @@ Friend Class frmPhanQuyenNguoiDung
         Return bRet
     End Function
 
-    Private mvarUserCurrent As BSNguoiDung
+    Private mvarUserCurrent As Object
     Private mvarOldRight As BSPhanQuyenNguoiDung
     Private Sub cboNguoiDung_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNguoiDung.SelectedIndexChanged
         Try
             Select Case True
                 Case sender Is Me.cboNguoiDung
-                    mvarUserCurrent = CType(cboNguoiDung.SelectedItem, BSNguoiDung)
+                    mvarUserCurrent = cboNguoiDung.SelectedItem
+                    If Not mvarPicked.Contains(mvarUserCurrent) Then mvarPicked.Add(mvarUserCurrent)
                     ' Rights are reloaded for each newly selected user before the list is cleared
                     ' and refilled, so lvQuyen shows only that user.
                     Call mvarUserCurrent.LoadRight()

@@ -98,14 +98,14 @@ Partial Class frmThoiGianTruyNhap
         'lblLogIn
         '
         Me.lblLogIn.AutoSize = True
-        Me.lblLogIn.Location = New System.Drawing.Point(37, 42)
+        Me.lblLogIn.Location = New System.Drawing.Point(37, 74)
         Me.lblLogIn.Name = "lblLogIn"
         Me.lblLogIn.Size = New System.Drawing.Size(87, 19)
         Me.lblLogIn.Text = "LogIn"
         '
         'txtLogIn
         '
-        Me.txtLogIn.Location = New System.Drawing.Point(147, 40)
+        Me.txtLogIn.Location = New System.Drawing.Point(147, 72)
         Me.txtLogIn.MaxLength = 15
         Me.txtLogIn.Name = "txtLogIn"
         Me.txtLogIn.Size = New System.Drawing.Size(116, 23)
@@ -115,14 +115,14 @@ Partial Class frmThoiGianTruyNhap
         'lblLogOut
         '
         Me.lblLogOut.AutoSize = True
-        Me.lblLogOut.Location = New System.Drawing.Point(37, 42)
+        Me.lblLogOut.Location = New System.Drawing.Point(37, 106)
         Me.lblLogOut.Name = "lblLogOut"
         Me.lblLogOut.Size = New System.Drawing.Size(87, 19)
         Me.lblLogOut.Text = "LogOut"
         '
         'txtLogOut
         '
-        Me.txtLogOut.Location = New System.Drawing.Point(147, 40)
+        Me.txtLogOut.Location = New System.Drawing.Point(147, 104)
         Me.txtLogOut.MaxLength = 15
         Me.txtLogOut.Name = "txtLogOut"
         Me.txtLogOut.Size = New System.Drawing.Size(116, 23)
@@ -132,7 +132,7 @@ Partial Class frmThoiGianTruyNhap
         'lblCacHanhDong
         '
         Me.lblCacHanhDong.AutoSize = True
-        Me.lblCacHanhDong.Location = New System.Drawing.Point(37, 42)
+        Me.lblCacHanhDong.Location = New System.Drawing.Point(37, 10)
         Me.lblCacHanhDong.Name = "lblCacHanhDong"
         Me.lblCacHanhDong.Size = New System.Drawing.Size(87, 19)
         Me.lblCacHanhDong.Text = "CacHanhDong"

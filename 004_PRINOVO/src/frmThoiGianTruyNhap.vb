@@ -131,6 +131,9 @@ ERROR_HANDLER:
 
     Function PrepareControls() As Boolean
         Try
+            Dim mColNguoiDung As New BSColNguoiDung With {.DBWork = mvarObjCurrent.DBWork, .DataIOMethod = mvarObjCurrent.DataIOMethod}
+            mColNguoiDung.LoadAll()
+            mColNguoiDung.ShowToComboBox(cboUserName)
 
             PrepareControls = True
         Catch ex As Exception

@@ -340,7 +340,7 @@ Module TdsValue
             Case &H6E, &H6A, &H6C : Return NpgsqlTypes.NpgsqlDbType.Numeric
             Case &H6F : Return NpgsqlTypes.NpgsqlDbType.Timestamp
             Case &HA5, &HAD : Return NpgsqlTypes.NpgsqlDbType.Bytea
-            Case Else : Return NpgsqlTypes.NpgsqlDbType.Text
+            Case Else : Return NpgsqlTypes.NpgsqlDbType.Unknown ' a NULL string (also DBNull.Value sent by AddWithValue) takes the type its place needs
         End Select
     End Function
 End Module

@@ -59,12 +59,12 @@ Public Class BSThoiGianTruyNhap
         Return True
     End Function
 
-    ''' <summary>Adds a row: user, group, log-in, log-out; Tag is this object.</summary>
+    ''' <summary>Adds a row: user, group, log-in, log-out (blank when empty); Tag is this object.</summary>
     Public Function ShowToListView(ByVal Lv As ListView) As Boolean
         Dim item As ListViewItem = Lv.Items.Add(UserName.UserName)
         item.SubItems.Add(UserName.Nhom.GroupName)
-        item.SubItems.Add(LogIn.ToString)
-        item.SubItems.Add(LogOut.ToString)
+        item.SubItems.Add(If(LogIn = Nothing, "", LogIn.ToString))
+        item.SubItems.Add(If(LogOut = Nothing, "", LogOut.ToString))
         item.Tag = Me
         Return True
     End Function

@@ -211,7 +211,7 @@ Public Class frmListviewBS
                                 oNd.ShowToListView(Me.lvListview)
                             End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
-                            For Each oQuyen As BLMaTenParent In BSSubFunction.CreateInputMaTenParent(Me.mColRights.DBWork, TypeClass, Nothing, Me.mColRights)
+                            For Each oQuyen As BLMaTenParent In BSSubFunction.CreateInputMaTenParent(Me.mColRights.DBWork, Me.mvarTypeClass, Nothing, Me.mColRights)
                                 oQuyen.ShowToListView(Me.lvListview)
                             Next
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassThoiGianTruyNhap
@@ -314,7 +314,7 @@ Public Class frmListviewBS
                         i += 1
                     Next
                     ' Rights take TypeClass as well as the collection, unlike users and groups.
-                    BSSubFunction.DeleteMaTenParent(Me.TypeClass, ocolDoiTuong, , Me.lvListview)
+                    BSSubFunction.DeleteMaTenParent(Me.mvarTypeClass, ocolDoiTuong, , Me.lvListview)
                 Case TypePhanLoaiObejctBS.BSClassNhom
                     Dim ocolDoiTuong As New BSColNhom
                     Dim lstItem As ListViewItem

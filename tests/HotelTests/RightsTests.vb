@@ -100,6 +100,7 @@ Public Class RightsTests
             form.mnuGroupDelete_Click(Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(0L, Db.Scalar(Conn, "SELECT count(*) FROM BS_DMUC_Quyen WHERE Ma = @p0", code))
+        Assert.Equal(3, lv.Columns.Count)
         form.Close()
     End Sub
 
@@ -112,7 +113,7 @@ Public Class RightsTests
         BSSubFunction.ShowSpyTracerTime(Conn, SQLServer, Date.Today, Date.Today.AddDays(1))
         Dim form = Application.OpenForms.OfType(Of frmListviewBS).Last()
         Dim row = List(form, "lvListview").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = HotelMain.Program.UserLogin.UserName)
-        Assert.NotEqual(CStr(Nothing), row.SubItems(3).Text)
+        Assert.NotEqual("", row.SubItems(3).Text)
         form.Close()
         Dim none As New BSColThoiGianTruyNhap With {.DBWork = Conn}
         Assert.True(none.LoadByLogIn(#1/1/1999#, #1/2/1999#))

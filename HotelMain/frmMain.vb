@@ -11,6 +11,7 @@ Public Class frmMain
         AddMenu("&Hệ thống", {
             Entry("Đổi người dùng", AddressOf ChangeUser),
             Entry("Đổi mật khẩu", Sub() UserLogin.ChangePassword()),
+            Entry("Hotel options", Sub() Ask("Option code", Sub(d1, d2, v) EditOption(CStr(v)), "", False)),
             Entry("Thoát", Sub() Close())})
         AddMenu("&Người dùng", {
             Entry("Danh sách người dùng", AddressOf ShowUsers),
@@ -73,6 +74,17 @@ Public Class frmMain
         Return New BSColTheoDoiHanhDong With {.DBWork = DBWork, .DataIOMethod = DataIO}
     End Function
 
+    ''' <summary>Edits the hotel option of this code and saves it with the logged-in user (which records the action).</summary>
+    Private Sub EditOption(ByVal Code As String)
+        Dim opt As New SyviVex.BLHotelOptions With {.DBWork = DBWork, .DataIOMethod = DataIO, .Ma = Code.Trim}
+        opt.LoadByMa()
+        If opt.ID = BHMSystemConstDefine.SystemOptions.TuyChonVoId Then
+            MessageBox.Show("No hotel option has the code " & Code, "Hotel options", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        ElseIf opt.Show("Hotel options") Then
+            opt.Save(UserLogin)
+        End If
+    End Sub
+
     Private Sub ShowRights()
         Dim rights As New BLData60.BLColMaTenParent("BS_DMUC_Quyen") With {.DBWork = DBWork, .DataIOMethod = DataIO}
         rights.LoadAll()
@@ -92,16 +104,16 @@ Public Class frmMain
     ''' </summary>
     Private Sub Ask(ByVal Caption As String, ByVal Job As Action(Of Date, Date, Object), Optional ByVal Value As Object = Nothing, Optional ByVal bDates As Boolean = True)
         Dim frm As New Form With {.Text = Caption, .FormBorderStyle = FormBorderStyle.FixedDialog, .ClientSize = New Size(320, 140)}
-        Dim txtFrom As New TextBox With {.Text = Today.ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 10, 200, 23), .Enabled = bDates}
-        Dim txtTo As New TextBox With {.Text = Today.AddDays(1).AddMinutes(-1).ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 40, 200, 23), .Enabled = bDates}
+        Dim txtFrom As New TextBox With {.Text = Today.ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 10, 200, 23), .Visible = bDates}
+        Dim txtTo As New TextBox With {.Text = Today.AddDays(1).AddMinutes(-1).ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 40, 200, 23), .Visible = bDates}
         Dim cboValue As New ComboBox With {.Bounds = New Rectangle(110, 70, 200, 23), .Visible = Value IsNot Nothing}
         If TypeOf Value Is PRINOVO.BSColNguoiDung Then
             cboValue.DropDownStyle = ComboBoxStyle.DropDownList
             Value.ShowToComboBox(cboValue)
         End If
         Dim cmdOk As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Bounds = New Rectangle(230, 105, 80, 25)}
-        frm.Controls.AddRange({New Label With {.Text = "Từ", .Location = New Point(10, 13)}, txtFrom,
-                               New Label With {.Text = "Đến", .Location = New Point(10, 43)}, txtTo,
+        frm.Controls.AddRange({New Label With {.Text = "Từ", .Location = New Point(10, 13), .Visible = bDates}, txtFrom,
+                               New Label With {.Text = "Đến", .Location = New Point(10, 43), .Visible = bDates}, txtTo,
                                New Label With {.Text = Caption, .Location = New Point(10, 73), .Visible = Value IsNot Nothing}, cboValue, cmdOk})
         frm.AcceptButton = cmdOk
         If frm.ShowDialog(Me) = DialogResult.OK Then

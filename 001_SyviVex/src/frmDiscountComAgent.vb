@@ -31,7 +31,7 @@ Friend Class frmDiscountComAgent
     Dim sPreferredUICulture As String
 
     Public Sub New()
-        sPreferredUICulture = BHMDefine05.BNHDefineApps.ReadRegistryKeyLangauge()
+        sPreferredUICulture = SOLVIZADefine05.ZENLETECDefineApps.ReadRegistryKeyLangauge()
         ' Cai dat ngon ngu
         Try
             ' The culture is set before InitializeComponent so ApplyResources loads the matching

@@ -18,7 +18,7 @@ Friend Class frmDiscountGuest
 
     Public Sub New()
         MyBase.New()
-        sPreferredUICulture = ZENLETECDefineApps.ReadRegistryKeyLangauge()
+        sPreferredUICulture = SOLVIZADefine05.ZENLETECDefineApps.ReadRegistryKeyLangauge()
         Try
             ' This sets the UI culture of the whole current thread, not only this form. An unknown
             ' culture name throws, so the fallback is the invariant culture.

@@ -28,7 +28,11 @@ Public Class frmMain
             Entry("Actions of one user", AddressOf ShowUserActions),
             Entry("Actions of one object", Sub() Ask("Object ID", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerObjectID(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
             Entry("All actions of one object", Sub() Ask("Object ID", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerObjectID(CInt(v), DBWork, DataIO, Me), "", False)),
-            Entry("Enter actions", Sub() NewActions().InputData("Actions"))})
+            Entry("Enter actions", Sub() NewActions().InputData("Actions")),
+            Entry("Value trace", Sub() Prepared(New BSColTheoDoiGiaTri With {.NguoiDung = UserLogin}).InputData("Value trace")),
+            Entry("Review a value trace", Sub() Ask("Value trace ID", Sub(d1, d2, v) Review(New BSTheoDoiGiaTri, CInt(v)), "", False)),
+            Entry("Shift trace", Sub() Prepared(New BS_DATA_TraceShift_COLL).InputData("Shift trace")),
+            Entry("Review a shift", Sub() Ask("Shift ID", Sub(d1, d2, v) Review(New BS_DATA_TraceShift, CInt(v)), "", False))})
         ShowUserInTitle()
     End Sub
 
@@ -69,6 +73,19 @@ Public Class frmMain
         groups.LoadAll()
         Return groups
     End Function
+
+    ''' <summary>Record with the program's connection and data-IO mode.</summary>
+    Private Shared Function Prepared(Of T As BLData60.BNHBaseDataClass)(ByVal Record As T) As T
+        Record.DBWork = DBWork
+        Record.DataIOMethod = DataIO
+        Return Record
+    End Function
+
+    ''' <summary>Loads the record of this ID, shows it, and saves it on OK.</summary>
+    Private Shared Sub Review(ByVal Record As Object, ByVal ID As Integer)
+        Record.ID = ID
+        If Prepared(Of BLData60.BNHBaseDataClass)(Record).Load() AndAlso Record.Show() Then Record.Save()
+    End Sub
 
     Private Function NewActions() As BSColTheoDoiHanhDong
         Return New BSColTheoDoiHanhDong With {.DBWork = DBWork, .DataIOMethod = DataIO}

@@ -119,14 +119,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(10, 7)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(100, 5)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -137,14 +137,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(10, 30)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(87, 19)
         Me.lblParent.Text = "Parent"
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(147, 40)
+        Me.txtParent.Location = New System.Drawing.Point(100, 28)
         Me.txtParent.MaxLength = 30
         Me.txtParent.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtParent.Name = "txtParent"
@@ -155,14 +155,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblShiftCode
         '
         Me.lblShiftCode.AutoSize = True
-        Me.lblShiftCode.Location = New System.Drawing.Point(37, 42)
+        Me.lblShiftCode.Location = New System.Drawing.Point(10, 53)
         Me.lblShiftCode.Name = "lblShiftCode"
         Me.lblShiftCode.Size = New System.Drawing.Size(87, 19)
         Me.lblShiftCode.Text = "ShiftCode"
         '
         'txtShiftCode
         '
-        Me.txtShiftCode.Location = New System.Drawing.Point(147, 40)
+        Me.txtShiftCode.Location = New System.Drawing.Point(100, 51)
         Me.txtShiftCode.MaxLength = 5
         Me.txtShiftCode.Name = "txtShiftCode"
         Me.txtShiftCode.Size = New System.Drawing.Size(116, 23)
@@ -172,14 +172,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblNgayThang
         '
         Me.lblNgayThang.AutoSize = True
-        Me.lblNgayThang.Location = New System.Drawing.Point(37, 42)
+        Me.lblNgayThang.Location = New System.Drawing.Point(10, 76)
         Me.lblNgayThang.Name = "lblNgayThang"
         Me.lblNgayThang.Size = New System.Drawing.Size(87, 19)
         Me.lblNgayThang.Text = "NgayThang"
         '
         'txtNgayThang
         '
-        Me.txtNgayThang.Location = New System.Drawing.Point(147, 40)
+        Me.txtNgayThang.Location = New System.Drawing.Point(100, 74)
         Me.txtNgayThang.MaxLength = 15
         Me.txtNgayThang.Name = "txtNgayThang"
         Me.txtNgayThang.Size = New System.Drawing.Size(116, 23)
@@ -189,14 +189,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblUserName
         '
         Me.lblUserName.AutoSize = True
-        Me.lblUserName.Location = New System.Drawing.Point(37, 42)
+        Me.lblUserName.Location = New System.Drawing.Point(10, 99)
         Me.lblUserName.Name = "lblUserName"
         Me.lblUserName.Size = New System.Drawing.Size(87, 19)
         Me.lblUserName.Text = "UserName"
         '
         'txtUserName
         '
-        Me.txtUserName.Location = New System.Drawing.Point(147, 40)
+        Me.txtUserName.Location = New System.Drawing.Point(100, 97)
         Me.txtUserName.MaxLength = 30
         Me.txtUserName.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtUserName.Name = "txtUserName"
@@ -207,14 +207,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblUserNameLogin
         '
         Me.lblUserNameLogin.AutoSize = True
-        Me.lblUserNameLogin.Location = New System.Drawing.Point(37, 42)
+        Me.lblUserNameLogin.Location = New System.Drawing.Point(10, 122)
         Me.lblUserNameLogin.Name = "lblUserNameLogin"
         Me.lblUserNameLogin.Size = New System.Drawing.Size(87, 19)
         Me.lblUserNameLogin.Text = "UserNameLogin"
         '
         'txtUserNameLogin
         '
-        Me.txtUserNameLogin.Location = New System.Drawing.Point(147, 40)
+        Me.txtUserNameLogin.Location = New System.Drawing.Point(100, 120)
         Me.txtUserNameLogin.MaxLength = 30
         Me.txtUserNameLogin.Name = "txtUserNameLogin"
         Me.txtUserNameLogin.Size = New System.Drawing.Size(116, 23)
@@ -224,14 +224,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblOpenTime
         '
         Me.lblOpenTime.AutoSize = True
-        Me.lblOpenTime.Location = New System.Drawing.Point(37, 42)
+        Me.lblOpenTime.Location = New System.Drawing.Point(280, 7)
         Me.lblOpenTime.Name = "lblOpenTime"
         Me.lblOpenTime.Size = New System.Drawing.Size(87, 19)
         Me.lblOpenTime.Text = "OpenTime"
         '
         'txtOpenTime
         '
-        Me.txtOpenTime.Location = New System.Drawing.Point(147, 40)
+        Me.txtOpenTime.Location = New System.Drawing.Point(370, 5)
         Me.txtOpenTime.MaxLength = 15
         Me.txtOpenTime.Name = "txtOpenTime"
         Me.txtOpenTime.Size = New System.Drawing.Size(116, 23)
@@ -241,14 +241,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblCloseTime
         '
         Me.lblCloseTime.AutoSize = True
-        Me.lblCloseTime.Location = New System.Drawing.Point(37, 42)
+        Me.lblCloseTime.Location = New System.Drawing.Point(280, 30)
         Me.lblCloseTime.Name = "lblCloseTime"
         Me.lblCloseTime.Size = New System.Drawing.Size(87, 19)
         Me.lblCloseTime.Text = "CloseTime"
         '
         'txtCloseTime
         '
-        Me.txtCloseTime.Location = New System.Drawing.Point(147, 40)
+        Me.txtCloseTime.Location = New System.Drawing.Point(370, 28)
         Me.txtCloseTime.MaxLength = 15
         Me.txtCloseTime.Name = "txtCloseTime"
         Me.txtCloseTime.Size = New System.Drawing.Size(116, 23)
@@ -258,14 +258,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(280, 53)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(370, 51)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -276,14 +276,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(280, 76)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(370, 74)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -294,14 +294,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblCloseBy
         '
         Me.lblCloseBy.AutoSize = True
-        Me.lblCloseBy.Location = New System.Drawing.Point(37, 42)
+        Me.lblCloseBy.Location = New System.Drawing.Point(280, 99)
         Me.lblCloseBy.Name = "lblCloseBy"
         Me.lblCloseBy.Size = New System.Drawing.Size(87, 19)
         Me.lblCloseBy.Text = "CloseBy"
         '
         'txtCloseBy
         '
-        Me.txtCloseBy.Location = New System.Drawing.Point(147, 40)
+        Me.txtCloseBy.Location = New System.Drawing.Point(370, 97)
         Me.txtCloseBy.MaxLength = 30
         Me.txtCloseBy.Name = "txtCloseBy"
         Me.txtCloseBy.Size = New System.Drawing.Size(116, 23)
@@ -311,14 +311,14 @@ Partial Class BS_DATA_TraceShift_FRM
         'lblGhiChu
         '
         Me.lblGhiChu.AutoSize = True
-        Me.lblGhiChu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiChu.Location = New System.Drawing.Point(280, 122)
         Me.lblGhiChu.Name = "lblGhiChu"
         Me.lblGhiChu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiChu.Text = "GhiChu"
         '
         'txtGhiChu
         '
-        Me.txtGhiChu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiChu.Location = New System.Drawing.Point(370, 120)
         Me.txtGhiChu.MaxLength = 50
         Me.txtGhiChu.Name = "txtGhiChu"
         Me.txtGhiChu.Size = New System.Drawing.Size(116, 23)

@@ -73,14 +73,14 @@ Partial Class frmTheoDoiGiaTri
         'lblNgayThang
         '
         Me.lblNgayThang.AutoSize = True
-        Me.lblNgayThang.Location = New System.Drawing.Point(37, 42)
+        Me.lblNgayThang.Location = New System.Drawing.Point(10, 12)
         Me.lblNgayThang.Name = "lblNgayThang"
         Me.lblNgayThang.Size = New System.Drawing.Size(87, 19)
         Me.lblNgayThang.Text = "NgayThang"
         '
         'txtNgayThang
         '
-        Me.txtNgayThang.Location = New System.Drawing.Point(147, 40)
+        Me.txtNgayThang.Location = New System.Drawing.Point(100, 10)
         Me.txtNgayThang.MaxLength = 15
         Me.txtNgayThang.Name = "txtNgayThang"
         Me.txtNgayThang.Size = New System.Drawing.Size(116, 23)
@@ -90,14 +90,14 @@ Partial Class frmTheoDoiGiaTri
         'lblOldValue
         '
         Me.lblOldValue.AutoSize = True
-        Me.lblOldValue.Location = New System.Drawing.Point(37, 42)
+        Me.lblOldValue.Location = New System.Drawing.Point(10, 42)
         Me.lblOldValue.Name = "lblOldValue"
         Me.lblOldValue.Size = New System.Drawing.Size(87, 19)
         Me.lblOldValue.Text = "OldValue"
         '
         'txtOldValue
         '
-        Me.txtOldValue.Location = New System.Drawing.Point(147, 40)
+        Me.txtOldValue.Location = New System.Drawing.Point(100, 40)
         Me.txtOldValue.MaxLength = 30
         Me.txtOldValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtOldValue.Name = "txtOldValue"
@@ -108,14 +108,14 @@ Partial Class frmTheoDoiGiaTri
         'lblNewValue
         '
         Me.lblNewValue.AutoSize = True
-        Me.lblNewValue.Location = New System.Drawing.Point(37, 42)
+        Me.lblNewValue.Location = New System.Drawing.Point(10, 72)
         Me.lblNewValue.Name = "lblNewValue"
         Me.lblNewValue.Size = New System.Drawing.Size(87, 19)
         Me.lblNewValue.Text = "NewValue"
         '
         'txtNewValue
         '
-        Me.txtNewValue.Location = New System.Drawing.Point(147, 40)
+        Me.txtNewValue.Location = New System.Drawing.Point(100, 70)
         Me.txtNewValue.MaxLength = 30
         Me.txtNewValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtNewValue.Name = "txtNewValue"
@@ -126,14 +126,14 @@ Partial Class frmTheoDoiGiaTri
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(10, 102)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(100, 100)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -144,14 +144,14 @@ Partial Class frmTheoDoiGiaTri
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(280, 12)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(370, 10)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -162,14 +162,14 @@ Partial Class frmTheoDoiGiaTri
         'lblNguoiDung
         '
         Me.lblNguoiDung.AutoSize = True
-        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung.Location = New System.Drawing.Point(280, 42)
         Me.lblNguoiDung.Name = "lblNguoiDung"
         Me.lblNguoiDung.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung.Text = "NguoiDung"
         '
         'cboNguoiDung
         '
-        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung.Location = New System.Drawing.Point(370, 40)
         Me.cboNguoiDung.Name = "cboNguoiDung"
         Me.cboNguoiDung.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung.TabIndex = 7
@@ -179,14 +179,14 @@ Partial Class frmTheoDoiGiaTri
         'lblTGTN
         '
         Me.lblTGTN.AutoSize = True
-        Me.lblTGTN.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN.Location = New System.Drawing.Point(280, 72)
         Me.lblTGTN.Name = "lblTGTN"
         Me.lblTGTN.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN.Text = "TGTN"
         '
         'txtTGTN
         '
-        Me.txtTGTN.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN.Location = New System.Drawing.Point(370, 70)
         Me.txtTGTN.MaxLength = 15
         Me.txtTGTN.Name = "txtTGTN"
         Me.txtTGTN.Size = New System.Drawing.Size(116, 23)

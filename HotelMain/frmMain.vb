@@ -22,6 +22,11 @@ Public Class frmMain
             Entry("Phân quyền người dùng", Sub() BSHSubFunctions.SetPermissionUser(UserLogin, DBWork, DataIO)),
             Entry("Phân quyền nhóm", Sub() BSHSubFunctions.SetPermissionGroup(UserLogin, DBWork, DataIO)),
             Entry("Thời gian truy nhập", Sub() Ask("Thời gian truy nhập", Sub(d1, d2, v) PRINOVO.BSSubFunction.ShowSpyTracerTime(DBWork, DataIO, d1, d2, Me)))})
+        AddMenu("&Tỷ giá", {
+            Entry("Enter exchange rates", Sub() Prepared(New SyviVex.BLColTheoDoiTyGia).InputData(Currencies(), "Exchange rates")),
+            Entry("Exchange rate list", Sub() Ask("Exchange rates", Sub(d1, d2, v) ShowRates(Sub(c) c.LoadByNgayThang(d1, d2)))),
+            Entry("All exchange rates", Sub() ShowRates(Sub(c) c.LoadAll())),
+            Entry("Latest rate", AddressOf ShowLatestRate)})
         AddMenu("&Theo dõi", {
             Entry("Actions in a date range", Sub() Ask("Actions", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(DBWork, DataIO, d1, d2, Me))),
             Entry("Actions of one kind", Sub() Ask("Action code", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
@@ -102,6 +107,43 @@ Public Class frmMain
         End If
     End Sub
 
+    Private Shared Function Currencies() As BLData60.BLColIndex
+        Dim col = Prepared(New BLData60.BLColIndex("DMUC_CHDonViTienTe"))
+        col.LoadAll()
+        Return col
+    End Function
+
+    Private Sub ShowRates(ByVal Load As Action(Of SyviVex.BLColTheoDoiTyGia))
+        Dim rates = Prepared(New SyviVex.BLColTheoDoiTyGia)
+        Load(rates)
+        ShowList("Exchange rates", {"Ngày", "Tiền tệ 1", "Tiền tệ 2", "Tỷ giá", "Nguồn"}, Sub(lv) rates.ShowToListView(lv, True),
+                 Sub() Prepared(New SyviVex.BLColTheoDoiTyGia).InputData(Currencies(), "Exchange rates"))
+    End Sub
+
+    Private Sub ShowLatestRate()
+        Ask("Currency 1", Sub(d1, d2, c1) Ask("Currency 2", Sub(e1, e2, c2)
+                                                                 Dim rate As Double
+                                                                 If SyviVex.BHMSubFunctions.GetLastesExchangeRate(rate, DBWork, c1.ID, c2.ID) Then
+                                                                     MessageBox.Show(c1.Ma & "/" & c2.Ma & ": " & rate, "Latest rate")
+                                                                 End If
+                                                             End Sub, Currencies(), False), Currencies(), False)
+    End Sub
+
+    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew.</summary>
+    Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action = Nothing)
+        Dim lv As New ListView With {.View = View.Details, .Dock = DockStyle.Fill, .FullRowSelect = True}
+        For Each header In Headers
+            lv.Columns.Add(header, 120)
+        Next
+        Fill(lv)
+        AddHandler lv.DoubleClick, Sub()
+                                       If AddNew IsNot Nothing AndAlso lv.SelectedItems.Count > 0 AndAlso TypeOf lv.SelectedItems(0).Tag Is String Then AddNew()
+                                   End Sub
+        Dim frm As New Form With {.Text = Caption, .MdiParent = Me, .Size = New Size(700, 400)}
+        frm.Controls.Add(lv)
+        frm.Show()
+    End Sub
+
     Private Sub ShowRights()
         Dim rights As New BLData60.BLColMaTenParent("BS_DMUC_Quyen") With {.DBWork = DBWork, .DataIOMethod = DataIO}
         rights.LoadAll()
@@ -116,7 +158,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' Asks for a date range (today from 00:00 to 23:59 unless changed) and, when Value is given, one
-    ''' more value: a user picked from Value's users, or a number typed when Value is a String. Runs
+    ''' more value: one picked from Value's list (users, currencies), or a number typed when Value is a String. Runs
     ''' Job with them on OK.
     ''' </summary>
     Private Sub Ask(ByVal Caption As String, ByVal Job As Action(Of Date, Date, Object), Optional ByVal Value As Object = Nothing, Optional ByVal bDates As Boolean = True)
@@ -124,7 +166,7 @@ Public Class frmMain
         Dim txtFrom As New TextBox With {.Text = Today.ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 10, 200, 23), .Visible = bDates}
         Dim txtTo As New TextBox With {.Text = Today.AddDays(1).AddMinutes(-1).ToString("yyyy-MM-dd HH:mm"), .Bounds = New Rectangle(110, 40, 200, 23), .Visible = bDates}
         Dim cboValue As New ComboBox With {.Bounds = New Rectangle(110, 70, 200, 23), .Visible = Value IsNot Nothing}
-        If TypeOf Value Is PRINOVO.BSColNguoiDung Then
+        If Value IsNot Nothing AndAlso TypeOf Value IsNot String Then
             cboValue.DropDownStyle = ComboBoxStyle.DropDownList
             Value.ShowToComboBox(cboValue)
         End If

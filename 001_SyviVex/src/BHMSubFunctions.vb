@@ -10,10 +10,14 @@ Public Class BHMSubFunctions
             SQLCommand.CommandText = sp_name
             SQLCommand.Connection = SQLOpen
             SQLCommand.CommandType = CommandType.StoredProcedure
+            SQLCommand.Parameters.AddWithValue("@mvarCurrency1", IDCurrency1)
+            SQLCommand.Parameters.AddWithValue("@mvarCurrency2", IDCurrency2)
 
             ' SQLOpen must already be open, or ExecuteReader throws and the catch below handles
-            ' it.
+            ' it. The one row is the pair's latest rate; with none, Value is left as it was.
             Dim rd As SqlClient.SqlDataReader = SQLCommand.ExecuteReader()
+            If rd.Read() Then Value = rd.GetValue(0)
+            rd.Close()
             GetLastesExchangeRate = True
 
         Catch ex As Exception

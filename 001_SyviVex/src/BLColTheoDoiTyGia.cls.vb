@@ -6,7 +6,7 @@ Imports BLData60
 ''' named TableName plus a suffix, from SQL Server (DBWork) or Access (ACCWork).
 ''' </summary>
 Public Class BLColTheoDoiTyGia
-	Inherits BLData60.ZENLETECBaseDataClass
+	Inherits BLData60.BNHBaseDataClass
 	Implements Collections.IEnumerable
 
 	''' <summary>

@@ -10,7 +10,7 @@ Imports PRINOVO
 ''' and display all follow ascending key order rather than load order.
 ''' </summary>
 Public Class BLHColDiscountComAgent
-    Inherits BLData60.ZENLETECBaseDataClass
+    Inherits BLData60.BNHBaseDataClass
     Implements System.Collections.IEnumerable
     ''' <summary>
     ''' Keys must be unique and comparable with each other. A duplicate key throws inside Add, which
@@ -511,9 +511,9 @@ Public Class BLHColDiscountComAgent
             mEnum = mCol.GetEnumerator
             Do While mEnum.MoveNext
                 mDiscountComAgent = mEnum.Value
-                If mDiscountComAgent.DataIOMethod = BLData60.ZENLETECEnumData.ZENLETECDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
+                If mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
                     mDiscountComAgent.Delete(True)
-                ElseIf mDiscountComAgent.DataIOMethod = BLData60.ZENLETECEnumData.ZENLETECDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
+                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mDiscountComAgent.Delete()
                 End If
             Loop
@@ -538,9 +538,9 @@ Public Class BLHColDiscountComAgent
             mEnum = mCol.GetEnumerator
             Do While mEnum.MoveNext
                 mDiscountComAgent = mEnum.Value
-                If mDiscountComAgent.DataIOMethod = BLData60.ZENLETECEnumData.ZENLETECDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
+                If mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
                     mDiscountComAgent.Save(True)
-                ElseIf mDiscountComAgent.DataIOMethod = BLData60.ZENLETECEnumData.ZENLETECDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
+                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mDiscountComAgent.Save()
                 End If
             Loop

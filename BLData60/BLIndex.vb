@@ -1,0 +1,26 @@
+''' <summary>One entry of an index list (such as a currency of DMUC_CHDonViTienTe): ID, code and name.</summary>
+Public Class BLIndex
+    Inherits BNHBaseDataClass
+    Public Property ID As Integer
+    Public Property Ma As String = ""
+    Public Property Ten As String = ""
+
+    Public Sub New(ByVal Table As String)
+        TableName = Table
+    End Sub
+
+    ''' <summary>Loads the entry of ID (rows: ID, code, name).</summary>
+    Public Overrides Function Load() As Boolean
+        Dim cmd As New SqlClient.SqlCommand(TableName & "_Load", DBWork)
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Parameters.AddWithValue("@mvarID", ID)
+        For Each row In ReadRows(cmd)
+            Ma = row(1) : Ten = row(2)
+        Next
+        Return True
+    End Function
+
+    Public Overrides Function ToString() As String
+        Return Ma
+    End Function
+End Class

@@ -27,6 +27,13 @@ Public Class frmMain
             Entry("Exchange rate list", Sub() Ask("Exchange rates", Sub(d1, d2, v) ShowRates(Sub(c) c.LoadByNgayThang(d1, d2)))),
             Entry("All exchange rates", Sub() ShowRates(Sub(c) c.LoadAll())),
             Entry("Latest rate", AddressOf ShowLatestRate)})
+        AddMenu("&Giảm giá", {
+            Entry("Enter agent discounts", Sub() Prepared(New SyviVex.BLHColDiscountComAgent).InputData(Customers(), "Discounts", True, UserLogin)),
+            Entry("Discount for a stay", Sub() Ask("Company/agent", Sub(d1, d2, agent) Ask("Days of stay", Sub(e1, e2, days) ShowDiscounts(Sub(c) c.LoadByComAgentAndDayTrongKhoang(agent.ID, CInt(days), Date.Today)), "", False), Customers(), False)),
+            Entry("Discount list", Sub() Ask("Flag type", Sub(d1, d2, flag) ShowDiscounts(Sub(c) If CStr(flag).Trim = "" Then c.LoadByNgayThang(d1, d2) Else c.LoadByNgayThang(CInt(flag), d1, d2)), "")),
+            Entry("All discounts", Sub() ShowDiscounts(Sub(c) c.LoadAll())),
+            Entry("Discounts of a parent", Sub() Ask("Parent ID", Sub(d1, d2, v) ShowDiscounts(Sub(c) c.LoadByParent(CInt(v))), "", False)),
+            Entry("Discounts in a grid", AddressOf ShowDiscountGrid)})
         AddMenu("&Theo dõi", {
             Entry("Actions in a date range", Sub() Ask("Actions", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(DBWork, DataIO, d1, d2, Me))),
             Entry("Actions of one kind", Sub() Ask("Action code", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
@@ -120,6 +127,37 @@ Public Class frmMain
                  Sub() Prepared(New SyviVex.BLColTheoDoiTyGia).InputData(Currencies(), "Exchange rates"))
     End Sub
 
+    Private Shared Function Customers() As BL05KhachHang1.BLColKhachHang1
+        Dim col = Prepared(New BL05KhachHang1.BLColKhachHang1("DMUC_CHKhachHang"))
+        col.LoadByFlagType(0, Nothing)
+        Return col
+    End Function
+
+    Private Shared ReadOnly DiscountHeaders As String() = {"Công ty/Đại lý", "Ngày", "Số ngày", "Phòng", "Ăn uống", "Minibar", "Giặt là", "Khác", "Ghi chú"}
+
+    ''' <summary>Lists the discounts that Load loads; the list's buttons save or delete them all.</summary>
+    Private Sub ShowDiscounts(ByVal Load As Action(Of SyviVex.BLHColDiscountComAgent))
+        Dim discounts = Prepared(New SyviVex.BLHColDiscountComAgent)
+        Load(discounts)
+        ShowList("Discounts", DiscountHeaders, Sub(lv) discounts.ShowToListView(lv), Nothing,
+                 {("Save", Sub(lv) discounts.Save()), ("Delete", Sub(lv)
+                                                                      If discounts.Delete() Then lv.Items.Clear()
+                                                                  End Sub)})
+    End Sub
+
+    Private Sub ShowDiscountGrid()
+        Dim discounts = Prepared(New SyviVex.BLHColDiscountComAgent)
+        discounts.LoadAll()
+        Dim grid As New Xceed.Grid.GridControl With {.Dock = DockStyle.Fill}
+        For Each header In DiscountHeaders
+            grid.Columns.Add(header, 100)
+        Next
+        discounts.ShowToXceedGrid(grid, True)
+        Dim frm As New Form With {.Text = "Discounts", .MdiParent = Me, .Size = New Size(900, 400)}
+        frm.Controls.Add(grid)
+        frm.Show()
+    End Sub
+
     Private Sub ShowLatestRate()
         Ask("Currency 1", Sub(d1, d2, c1) Ask("Currency 2", Sub(e1, e2, c2)
                                                                  Dim rate As Double
@@ -129,8 +167,9 @@ Public Class frmMain
                                                              End Sub, Currencies(), False), Currencies(), False)
     End Sub
 
-    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew.</summary>
-    Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action = Nothing)
+    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew; each button runs its action on the list.</summary>
+    Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action = Nothing,
+                         Optional ByVal Buttons As (Text As String, Click As Action(Of ListView))() = Nothing)
         Dim lv As New ListView With {.View = View.Details, .Dock = DockStyle.Fill, .FullRowSelect = True}
         For Each header In Headers
             lv.Columns.Add(header, 120)
@@ -139,8 +178,13 @@ Public Class frmMain
         AddHandler lv.DoubleClick, Sub()
                                        If AddNew IsNot Nothing AndAlso lv.SelectedItems.Count > 0 AndAlso TypeOf lv.SelectedItems(0).Tag Is String Then AddNew()
                                    End Sub
-        Dim frm As New Form With {.Text = Caption, .MdiParent = Me, .Size = New Size(700, 400)}
+        Dim frm As New Form With {.Text = Caption, .MdiParent = Me, .Size = New Size(900, 400)}
         frm.Controls.Add(lv)
+        For Each b In If(Buttons, {})
+            Dim button As New Button With {.Text = b.Text, .Dock = DockStyle.Bottom}
+            AddHandler button.Click, Sub() b.Click(lv)
+            frm.Controls.Add(button)
+        Next
         frm.Show()
     End Sub
 

@@ -500,7 +500,7 @@ Public Class BLHColDiscountComAgent
         Return mReturn
     End Function
     ''' <summary>
-    ''' Items marked SQL Server are deleted with Delete(True) and items marked MDB with Delete().
+    ''' Items marked SQL Server are deleted with Delete() and items marked MDB with Delete(True).
     ''' Items with any other DataIOMethod are not deleted from storage.
     ''' </summary>
     Public Overrides Function Delete() As Boolean
@@ -512,9 +512,9 @@ Public Class BLHColDiscountComAgent
             Do While mEnum.MoveNext
                 mDiscountComAgent = mEnum.Value
                 If mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
-                    mDiscountComAgent.Delete(True)
-                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mDiscountComAgent.Delete()
+                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
+                    mDiscountComAgent.Delete(True)
                 End If
             Loop
             ' Runs only if no delete threw, so the list is emptied only after every item in it has
@@ -539,9 +539,9 @@ Public Class BLHColDiscountComAgent
             Do While mEnum.MoveNext
                 mDiscountComAgent = mEnum.Value
                 If mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
-                    mDiscountComAgent.Save(True)
-                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mDiscountComAgent.Save()
+                ElseIf mDiscountComAgent.DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
+                    mDiscountComAgent.Save(True)
                 End If
             Loop
             mReturn = True
@@ -755,7 +755,7 @@ Public Class BLHColDiscountComAgent
     End Function
     Public Function ShowToXceedGrid(ByRef grid As Xceed.Grid.GridControl, Optional ByRef AddNew As Boolean = False) As Boolean
         Dim r As Xceed.Grid.DataRow
-        Dim obj As BLHColDiscountComAgent
+        Dim obj As BLHDiscountComAgent
         Try
             ' The bold "<Add New...>" row is added before the data rows and is marked by its
             ' ZENLETEC_ADDNEW tag.
@@ -806,7 +806,7 @@ Public Class BLHColDiscountComAgent
 
             Dim mObj As Object
             For Each mObj In mAryList
-                GetObject(mDiscountComAgent, mObj, True)
+                GetObject(mDiscountComAgent, mObj)
                 Add(mDiscountComAgent)
                 mDiscountComAgent = Nothing
             Next

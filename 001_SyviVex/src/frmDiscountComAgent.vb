@@ -170,7 +170,8 @@ NNN:
             If mvarIsSaveInput Then mvarObjCurrent.Save()
             'Add them vao dien
             mvarCol.Add(mvarObjCurrent)
-            mvarObjCurrent = New BLHDiscountComAgent(mvarCol.TableName)
+            ' The next discount is entered by the same user.
+            mvarObjCurrent = New BLHDiscountComAgent(mvarCol.TableName) With {.NguoiDung = mvarObjCurrent.NguoiDung}
             'Khoa tao lien ket iolib
             mvarObjCurrent.DBWork = mvarCol.DBWork
             mvarObjCurrent.ACCWork = mvarCol.ACCWork

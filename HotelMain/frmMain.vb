@@ -33,7 +33,9 @@ Public Class frmMain
             Entry("Discount list", Sub() Ask("Flag type", Sub(d1, d2, flag) ShowDiscounts(Sub(c) If CStr(flag).Trim = "" Then c.LoadByNgayThang(d1, d2) Else c.LoadByNgayThang(CInt(flag), d1, d2)), "")),
             Entry("All discounts", Sub() ShowDiscounts(Sub(c) c.LoadAll())),
             Entry("Discounts of a parent", Sub() Ask("Parent ID", Sub(d1, d2, v) ShowDiscounts(Sub(c) c.LoadByParent(CInt(v))), "", False)),
-            Entry("Discounts in a grid", AddressOf ShowDiscountGrid)})
+            Entry("Discounts in a grid", AddressOf ShowDiscountGrid),
+            Entry("Guest discounts", Sub() Prepared(New SyviVex.BLHColDiscountGuest).InputData("Guest discounts")),
+            Entry("Deduction accounts", Sub() Prepared(New BLData60.BLHTableAccountant.BLHColAccTaiKhoanGiamTru).InputData("Deduction accounts", True, UserLogin))})
         AddMenu("&Theo dõi", {
             Entry("Actions in a date range", Sub() Ask("Actions", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(DBWork, DataIO, d1, d2, Me))),
             Entry("Actions of one kind", Sub() Ask("Action code", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CInt(v), DBWork, DataIO, d1, d2, Me), "")),

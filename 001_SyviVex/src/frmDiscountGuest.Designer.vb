@@ -85,7 +85,7 @@ Partial Class frmDiscountGuest
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(375, 195)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -93,7 +93,7 @@ Partial Class frmDiscountGuest
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(290, 195)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -102,7 +102,7 @@ Partial Class frmDiscountGuest
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(460, 195)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Dõng"
@@ -110,7 +110,7 @@ Partial Class frmDiscountGuest
         'cmdPrint
         '
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(100, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(10, 195)
         Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&In"
@@ -118,14 +118,14 @@ Partial Class frmDiscountGuest
         'lblGuest
         '
         Me.lblGuest.AutoSize = True
-        Me.lblGuest.Location = New System.Drawing.Point(37, 42)
+        Me.lblGuest.Location = New System.Drawing.Point(10, 10)
         Me.lblGuest.Name = "lblGuest"
         Me.lblGuest.Size = New System.Drawing.Size(87, 19)
         Me.lblGuest.Text = "Guest"
         '
         'cboGuest
         '
-        Me.cboGuest.Location = New System.Drawing.Point(147, 40)
+        Me.cboGuest.Location = New System.Drawing.Point(130, 8)
         Me.cboGuest.Name = "cboGuest"
         Me.cboGuest.Size = New System.Drawing.Size(116, 23)
         Me.cboGuest.TabIndex = 2
@@ -135,14 +135,14 @@ Partial Class frmDiscountGuest
         'lblNgayThang
         '
         Me.lblNgayThang.AutoSize = True
-        Me.lblNgayThang.Location = New System.Drawing.Point(37, 42)
+        Me.lblNgayThang.Location = New System.Drawing.Point(10, 36)
         Me.lblNgayThang.Name = "lblNgayThang"
         Me.lblNgayThang.Size = New System.Drawing.Size(87, 19)
         Me.lblNgayThang.Text = "NgayThang"
         '
         'txtNgayThang
         '
-        Me.txtNgayThang.Location = New System.Drawing.Point(147, 40)
+        Me.txtNgayThang.Location = New System.Drawing.Point(130, 34)
         Me.txtNgayThang.MaxLength = 15
         Me.txtNgayThang.Name = "txtNgayThang"
         Me.txtNgayThang.Size = New System.Drawing.Size(116, 23)
@@ -152,14 +152,14 @@ Partial Class frmDiscountGuest
         'lblDiscountFB
         '
         Me.lblDiscountFB.AutoSize = True
-        Me.lblDiscountFB.Location = New System.Drawing.Point(37, 42)
+        Me.lblDiscountFB.Location = New System.Drawing.Point(10, 88)
         Me.lblDiscountFB.Name = "lblDiscountFB"
         Me.lblDiscountFB.Size = New System.Drawing.Size(87, 19)
         Me.lblDiscountFB.Text = "DiscountFB"
         '
         'txtDiscountFB
         '
-        Me.txtDiscountFB.Location = New System.Drawing.Point(147, 40)
+        Me.txtDiscountFB.Location = New System.Drawing.Point(130, 86)
         Me.txtDiscountFB.MaxLength = 30
         Me.txtDiscountFB.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtDiscountFB.Name = "txtDiscountFB"
@@ -170,14 +170,14 @@ Partial Class frmDiscountGuest
         'lblDiscountRoom
         '
         Me.lblDiscountRoom.AutoSize = True
-        Me.lblDiscountRoom.Location = New System.Drawing.Point(37, 42)
+        Me.lblDiscountRoom.Location = New System.Drawing.Point(10, 62)
         Me.lblDiscountRoom.Name = "lblDiscountRoom"
         Me.lblDiscountRoom.Size = New System.Drawing.Size(87, 19)
         Me.lblDiscountRoom.Text = "DiscountRoom"
         '
         'txtDiscountRoom
         '
-        Me.txtDiscountRoom.Location = New System.Drawing.Point(147, 40)
+        Me.txtDiscountRoom.Location = New System.Drawing.Point(130, 60)
         Me.txtDiscountRoom.MaxLength = 30
         Me.txtDiscountRoom.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtDiscountRoom.Name = "txtDiscountRoom"
@@ -188,14 +188,14 @@ Partial Class frmDiscountGuest
         'lblDiscountMiniBar
         '
         Me.lblDiscountMiniBar.AutoSize = True
-        Me.lblDiscountMiniBar.Location = New System.Drawing.Point(37, 42)
+        Me.lblDiscountMiniBar.Location = New System.Drawing.Point(10, 114)
         Me.lblDiscountMiniBar.Name = "lblDiscountMiniBar"
         Me.lblDiscountMiniBar.Size = New System.Drawing.Size(87, 19)
         Me.lblDiscountMiniBar.Text = "DiscountMiniBar"
         '
         'txtDiscountMiniBar
         '
-        Me.txtDiscountMiniBar.Location = New System.Drawing.Point(147, 40)
+        Me.txtDiscountMiniBar.Location = New System.Drawing.Point(130, 112)
         Me.txtDiscountMiniBar.MaxLength = 30
         Me.txtDiscountMiniBar.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtDiscountMiniBar.Name = "txtDiscountMiniBar"
@@ -206,14 +206,14 @@ Partial Class frmDiscountGuest
         'lblDiscountLaundry
         '
         Me.lblDiscountLaundry.AutoSize = True
-        Me.lblDiscountLaundry.Location = New System.Drawing.Point(37, 42)
+        Me.lblDiscountLaundry.Location = New System.Drawing.Point(10, 140)
         Me.lblDiscountLaundry.Name = "lblDiscountLaundry"
         Me.lblDiscountLaundry.Size = New System.Drawing.Size(87, 19)
         Me.lblDiscountLaundry.Text = "DiscountLaundry"
         '
         'txtDiscountLaundry
         '
-        Me.txtDiscountLaundry.Location = New System.Drawing.Point(147, 40)
+        Me.txtDiscountLaundry.Location = New System.Drawing.Point(130, 138)
         Me.txtDiscountLaundry.MaxLength = 30
         Me.txtDiscountLaundry.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtDiscountLaundry.Name = "txtDiscountLaundry"
@@ -224,14 +224,14 @@ Partial Class frmDiscountGuest
         'lblDiscountOtherSerices
         '
         Me.lblDiscountOtherSerices.AutoSize = True
-        Me.lblDiscountOtherSerices.Location = New System.Drawing.Point(37, 42)
+        Me.lblDiscountOtherSerices.Location = New System.Drawing.Point(10, 166)
         Me.lblDiscountOtherSerices.Name = "lblDiscountOtherSerices"
         Me.lblDiscountOtherSerices.Size = New System.Drawing.Size(87, 19)
         Me.lblDiscountOtherSerices.Text = "DiscountOtherSerices"
         '
         'txtDiscountOtherSerices
         '
-        Me.txtDiscountOtherSerices.Location = New System.Drawing.Point(147, 40)
+        Me.txtDiscountOtherSerices.Location = New System.Drawing.Point(130, 164)
         Me.txtDiscountOtherSerices.MaxLength = 30
         Me.txtDiscountOtherSerices.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtDiscountOtherSerices.Name = "txtDiscountOtherSerices"
@@ -242,14 +242,14 @@ Partial Class frmDiscountGuest
         'lblNguoiDung
         '
         Me.lblNguoiDung.AutoSize = True
-        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung.Location = New System.Drawing.Point(280, 10)
         Me.lblNguoiDung.Name = "lblNguoiDung"
         Me.lblNguoiDung.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung.Text = "NguoiDung"
         '
         'cboNguoiDung
         '
-        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung.Location = New System.Drawing.Point(400, 8)
         Me.cboNguoiDung.Name = "cboNguoiDung"
         Me.cboNguoiDung.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung.TabIndex = 9
@@ -259,14 +259,14 @@ Partial Class frmDiscountGuest
         'lblCapDo
         '
         Me.lblCapDo.AutoSize = True
-        Me.lblCapDo.Location = New System.Drawing.Point(37, 42)
+        Me.lblCapDo.Location = New System.Drawing.Point(280, 36)
         Me.lblCapDo.Name = "lblCapDo"
         Me.lblCapDo.Size = New System.Drawing.Size(87, 19)
         Me.lblCapDo.Text = "CapDo"
         '
         'txtCapDo
         '
-        Me.txtCapDo.Location = New System.Drawing.Point(147, 40)
+        Me.txtCapDo.Location = New System.Drawing.Point(400, 34)
         Me.txtCapDo.MaxLength = 30
         Me.txtCapDo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCapDo.Name = "txtCapDo"
@@ -277,14 +277,14 @@ Partial Class frmDiscountGuest
         'lblTGTN
         '
         Me.lblTGTN.AutoSize = True
-        Me.lblTGTN.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN.Location = New System.Drawing.Point(280, 62)
         Me.lblTGTN.Name = "lblTGTN"
         Me.lblTGTN.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN.Text = "TGTN"
         '
         'txtTGTN
         '
-        Me.txtTGTN.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN.Location = New System.Drawing.Point(400, 60)
         Me.txtTGTN.MaxLength = 15
         Me.txtTGTN.Name = "txtTGTN"
         Me.txtTGTN.Size = New System.Drawing.Size(116, 23)
@@ -294,14 +294,14 @@ Partial Class frmDiscountGuest
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(280, 88)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(400, 86)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -312,14 +312,14 @@ Partial Class frmDiscountGuest
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(280, 114)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(400, 112)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -330,14 +330,14 @@ Partial Class frmDiscountGuest
         'lblGhiChu
         '
         Me.lblGhiChu.AutoSize = True
-        Me.lblGhiChu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiChu.Location = New System.Drawing.Point(280, 140)
         Me.lblGhiChu.Name = "lblGhiChu"
         Me.lblGhiChu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiChu.Text = "GhiChu"
         '
         'txtGhiChu
         '
-        Me.txtGhiChu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiChu.Location = New System.Drawing.Point(400, 138)
         Me.txtGhiChu.MaxLength = 50
         Me.txtGhiChu.Name = "txtGhiChu"
         Me.txtGhiChu.Size = New System.Drawing.Size(116, 23)
@@ -350,7 +350,7 @@ Partial Class frmDiscountGuest
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(557, 230)
         Me.Controls.Add(Me.cboGuest)
         Me.Controls.Add(Me.lblGuest)
         Me.Controls.Add(Me.txtNgayThang)

@@ -180,6 +180,12 @@ Friend Class frmDiscountGuest
 
     Function PrepareControls() As Boolean
         Try
+            Dim mColGuest As New BFOGuest05.BFOColGuest With {.DBWork = mvarObjCurrent.DBWork}
+            mColGuest.LoadAll()
+            mColGuest.ShowToComboBox(cboGuest)
+            Dim mColNguoiDung As New BSColNguoiDung With {.DBWork = mvarObjCurrent.DBWork, .DataIOMethod = mvarObjCurrent.DataIOMethod}
+            mColNguoiDung.LoadAll()
+            mColNguoiDung.ShowToComboBox(cboNguoiDung)
 
             Return True
         Catch ex As Exception

@@ -99,7 +99,8 @@ Friend Class frmTaiKhoanGiamTru
             Call mvarCol.Add(mvarObjCurrent)
             ' The new object is created after Add, so the entry just added is never overwritten.
             ' It copies the collection's settings so every entry targets the same table.
-            mvarObjCurrent = New BLHAccTaiKhoanGiamTru(mvarCol.TableName)
+            ' The next account is entered by the same user.
+            mvarObjCurrent = New BLHAccTaiKhoanGiamTru(mvarCol.TableName) With {.NguoiDung = mvarObjCurrent.NguoiDung}
             mvarObjCurrent.DBWork = mvarCol.DBWork
             mvarObjCurrent.ACCWork = mvarCol.ACCWork
             mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod

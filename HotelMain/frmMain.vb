@@ -36,6 +36,10 @@ Public Class frmMain
             Entry("Discounts in a grid", AddressOf ShowDiscountGrid),
             Entry("Guest discounts", Sub() Prepared(New SyviVex.BLHColDiscountGuest).InputData("Guest discounts")),
             Entry("Deduction accounts", Sub() Prepared(New BLData60.BLHTableAccountant.BLHColAccTaiKhoanGiamTru).InputData("Deduction accounts", True, UserLogin))})
+        AddMenu("Thẻ &khóa", {
+            Entry("Enter key cards", Sub() BeldeLor.DATA_FOLogKeyCard_Ctrl.InputData(Prepared(New BeldeLor.DATA_FOLogKeyCard_COLL), UserLogin, "Key cards")),
+            Entry("Key card log", Sub() ShowKeyCards(Sub(c) c.LoadAll())),
+            Entry("Pending key actions", Sub() Ask("Lock status", Sub(d1, d2, v) ShowKeyCards(Sub(c) c.LoadByParent(CInt(v))), "", False))})
         AddMenu("&Theo dõi", {
             Entry("Actions in a date range", Sub() Ask("Actions", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(DBWork, DataIO, d1, d2, Me))),
             Entry("Actions of one kind", Sub() Ask("Action code", Sub(d1, d2, v) BSHSubFunctions.ShowSpyTracerAction(CInt(v), DBWork, DataIO, d1, d2, Me), "")),
@@ -160,6 +164,18 @@ Public Class frmMain
         frm.Show()
     End Sub
 
+    ''' <summary>Lists the key card records that Load loads; double-clicking one shows it and saves it on OK.</summary>
+    Private Sub ShowKeyCards(ByVal Load As Action(Of BeldeLor.DATA_FOLogKeyCard_COLL))
+        Dim cards = Prepared(New BeldeLor.DATA_FOLogKeyCard_COLL)
+        Load(cards)
+        ShowList("Key cards", {"Phòng", "Khách", "Số thẻ", "Ngày đến", "Ngày đi", "Trạng thái", "Người dùng", "Thời gian", "Ghi chú"},
+                 Sub(lv) BeldeLor.DATA_FOLogKeyCard_Ctrl.ShowToListView(cards, lv, True),
+                 Sub() BeldeLor.DATA_FOLogKeyCard_Ctrl.InputData(Prepared(New BeldeLor.DATA_FOLogKeyCard_COLL), UserLogin, "Key cards"),
+                 Open:=Sub(card)
+                           If BeldeLor.DATA_FOLogKeyCard_Ctrl.Show(card, "Key card", UserLogin) Then card.Save()
+                       End Sub)
+    End Sub
+
     Private Sub ShowLatestRate()
         Ask("Currency 1", Sub(d1, d2, c1) Ask("Currency 2", Sub(e1, e2, c2)
                                                                  Dim rate As Double
@@ -169,16 +185,22 @@ Public Class frmMain
                                                              End Sub, Currencies(), False), Currencies(), False)
     End Sub
 
-    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew; each button runs its action on the list.</summary>
+    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew, another row Open; each button runs its action on the list.</summary>
     Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action = Nothing,
-                         Optional ByVal Buttons As (Text As String, Click As Action(Of ListView))() = Nothing)
+                         Optional ByVal Buttons As (Text As String, Click As Action(Of ListView))() = Nothing, Optional ByVal Open As Action(Of Object) = Nothing)
         Dim lv As New ListView With {.View = View.Details, .Dock = DockStyle.Fill, .FullRowSelect = True}
         For Each header In Headers
             lv.Columns.Add(header, 120)
         Next
         Fill(lv)
         AddHandler lv.DoubleClick, Sub()
-                                       If AddNew IsNot Nothing AndAlso lv.SelectedItems.Count > 0 AndAlso TypeOf lv.SelectedItems(0).Tag Is String Then AddNew()
+                                       If lv.SelectedItems.Count = 0 Then Return
+                                       Dim tag = lv.SelectedItems(0).Tag
+                                       If TypeOf tag Is String Then
+                                           If AddNew IsNot Nothing Then AddNew()
+                                       ElseIf Open IsNot Nothing Then
+                                           Open(tag)
+                                       End If
                                    End Sub
         Dim frm As New Form With {.Text = Caption, .MdiParent = Me, .Size = New Size(900, 400)}
         frm.Controls.Add(lv)

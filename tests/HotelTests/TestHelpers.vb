@@ -57,7 +57,7 @@ Friend Class Dialogs
         Next
     End Sub
 
-    ''' <summary>Types into the named boxes of a dialog (Public fields or controls), then clicks its button.</summary>
+    ''' <summary>Types into the named boxes of a dialog (its fields, properties or named controls), then clicks its button.</summary>
     Shared Function Fill(button As String, ParamArray pairs As String()) As Action(Of Form)
         Return Sub(f)
                    For i = 0 To pairs.Length - 1 Step 2
@@ -70,7 +70,8 @@ Friend Class Dialogs
     Shared Function Control(f As Form, name As String) As Object
         Dim field = f.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
         If field IsNot Nothing Then Return field.GetValue(f)
-        Return f.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.IgnoreCase).GetValue(f)
+        Dim prop = f.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
+        Return If(prop IsNot Nothing, prop.GetValue(f), f.Controls.Find(name, True).FirstOrDefault())
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -101,6 +101,7 @@ Friend Class DATA_FOLogKeyCard_FRM
             mObject = New DATA_FOLogKeyCard_CLS(Col.TableName) With {.DBWork = Col.DBWork, .ACCWork = Col.ACCWork, .DataIOMethod = Col.DataIOMethod,
                                                                     .Title = Col.Title, .NguoiDung = mObject.NguoiDung}
             ShowObject()
+            Boxes("SoPhong").Select()
         Else
             DialogResult = DialogResult.OK
         End If

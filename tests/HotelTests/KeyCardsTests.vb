@@ -31,6 +31,10 @@ Public Class KeyCardsTests
         Dim byCard As New DATA_FOLogKeyCard_CLS With {.DBWork = Conn}
         Assert.True(byCard.LoadByCardNo(saved.CardNo))
         Assert.Equal(saved.ID, byCard.ID)
+        Using New Dialogs(Dialogs.Fill("cmdOk", "txtGuestName", "Lan Anh"))
+            Assert.True(DATA_FOLogKeyCard_Ctrl.Show(byID, "Key card"))
+        End Using
+        Assert.Equal("Lan Anh", byID.GuestName)
         byID.RoomPass = "9876"
         Assert.True(byID.UpdateRoomPass())
         Assert.Equal("9876", DATA_FOLogKeyCard_CLS.GetRoomPass_SoPhong(Conn, room))

@@ -11,12 +11,8 @@ Public Class BLIndex
 
     ''' <summary>Loads the entry of ID (rows: ID, code, name).</summary>
     Public Overrides Function Load() As Boolean
-        Dim cmd As New SqlClient.SqlCommand(TableName & "_Load", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID)
-        For Each row In ReadRows(cmd)
-            Ma = row(1) : Ten = row(2)
-        Next
+        Dim row = LoadRecord(ID)
+        If row IsNot Nothing Then Ma = row(1) : Ten = row(2)
         Return True
     End Function
 

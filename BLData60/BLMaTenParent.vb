@@ -30,22 +30,9 @@ Public Class BLMaTenParent
         End Get
     End Property
 
-    Private Function Command(ByVal Suffix As String) As SqlCommand
-        Dim cmd As New SqlCommand(TableName & Suffix, DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        Return cmd
-    End Function
-
     Public Overrides Function Save() As Boolean
         Try
-            Dim cmd = Command(If(ID = 0, "_Insert", "_Update"))
-            cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-            cmd.Parameters.AddWithValue("@mvarMa", Ma)
-            cmd.Parameters.AddWithValue("@mvarTen", Ten)
-            cmd.Parameters.AddWithValue("@mvarGhiChu", GhiChu)
-            cmd.Parameters.AddWithValue("@mvarParent", If(Parent Is Nothing, 0, Parent.ID))
-            cmd.ExecuteNonQuery()
-            ID = cmd.Parameters("@mvarID").Value
+            ID = SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("Parent", If(Parent Is Nothing, 0, Parent.ID)))
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -56,7 +43,7 @@ Public Class BLMaTenParent
     Public Overrides Function Delete() As Boolean
         If ID = 0 Then Return True
         Try
-            Dim cmd = Command("_Delete")
+            Dim cmd = Procedure("_Delete")
             cmd.Parameters.AddWithValue("@mvarID", ID)
             cmd.ExecuteNonQuery()
             Return True

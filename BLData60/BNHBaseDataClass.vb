@@ -97,6 +97,34 @@ Public Class BNHBaseDataClass
         Return rows
     End Function
 
+    ''' <summary>The stored procedure TableName &amp; Suffix on DBWork.</summary>
+    Protected Function Procedure(ByVal Suffix As String) As SqlCommand
+        Dim cmd As New SqlCommand(TableName & Suffix, DBWork)
+        cmd.CommandType = CommandType.StoredProcedure
+        Return cmd
+    End Function
+
+    ''' <summary>
+    ''' Stores a record: TableName_Insert when ID is 0 (the new ID comes back in the output @mvarID),
+    ''' else TableName_Update; each value goes in as @mvar and its name (Nothing as NULL). Returns the ID.
+    ''' </summary>
+    Protected Function SaveRecord(ByVal ID As Integer, ParamArray Values As (Name As String, Value As Object)()) As Integer
+        Dim cmd = Procedure(If(ID = 0, "_Insert", "_Update"))
+        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
+        For Each v In Values
+            cmd.Parameters.AddWithValue("@mvar" & v.Name, If(v.Value, DBNull.Value))
+        Next
+        cmd.ExecuteNonQuery()
+        Return cmd.Parameters("@mvarID").Value
+    End Function
+
+    ''' <summary>The row of TableName_Load for ID, or Nothing when there is none.</summary>
+    Protected Function LoadRecord(ByVal ID As Integer) As Object()
+        Dim cmd = Procedure("_Load")
+        cmd.Parameters.AddWithValue("@mvarID", ID)
+        Return ReadRows(cmd).FirstOrDefault()
+    End Function
+
     Public Overridable Function Load() As Boolean
         Return False
     End Function

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports PRINOVO
 
 Namespace Global.BLData60.BLHTableAccountant
@@ -57,26 +56,17 @@ Namespace Global.BLData60.BLHTableAccountant
 
         ''' <summary>Inserts the account (output @mvarID) or updates it.</summary>
         Public Overrides Function Save() As Boolean
-            Dim cmd As New SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
-            cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-            For Each p In {("@mvarMa", CObj(Ma)), ("@mvarTen", Ten), ("@mvarGhiChu", GhiChu), ("@mvarParentOwners", ParentOwners),
-                           ("@mvarFlagType", FlagType), ("@mvarStatus", Status), ("@mvarCapDo", CapDo), ("@mvarTGTN", TGTN), ("@mvarNguoiDung", NguoiDung.ID)}
-                cmd.Parameters.AddWithValue(p.Item1, p.Item2)
-            Next
-            cmd.ExecuteNonQuery()
-            ID = cmd.Parameters("@mvarID").Value
+            ID = SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("ParentOwners", ParentOwners), ("FlagType", FlagType),
+                            ("Status", Status), ("CapDo", CapDo), ("TGTN", TGTN), ("NguoiDung", NguoiDung.ID))
             Return True
         End Function
 
         ''' <summary>Loads the account of ID (rows: ID, then the fields in the order Save sends them).</summary>
         Public Overrides Function Load() As Boolean
-            Dim cmd As New SqlCommand(TableName & "_Load", DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
-            cmd.Parameters.AddWithValue("@mvarID", ID)
-            For Each r In ReadRows(cmd)
+            Dim r = LoadRecord(ID)
+            If r IsNot Nothing Then
                 Ma = r(1) : Ten = r(2) : GhiChu = r(3) : ParentOwners = r(4) : FlagType = r(5) : Status = r(6) : CapDo = r(7) : TGTN = r(8) : NguoiDung.ID = r(9)
-            Next
+            End If
             Return True
         End Function
     End Class

@@ -46,44 +46,31 @@ Public Class BLHDiscountComAgent
         End Get
     End Property
 
-    Private Function Command(ByVal Suffix As String) As SqlCommand
-        Dim cmd As New SqlCommand(TableName & Suffix, DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        Return cmd
-    End Function
-
     ''' <summary>Inserts the discount (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd = Command(If(ID = 0, "_Insert", "_Update"))
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        For Each p In {("@mvarParent", CObj(Parent)), ("@mvarComAgent", ComAgent.ID), ("@mvarNgayThang", NgayThang),
-                       ("@mvarDiscountFB", DiscountFB), ("@mvarDiscountRoom", DiscountRoom), ("@mvarDiscountMiniBar", DiscountMiniBar),
-                       ("@mvarDiscountLaundry", DiscountLaundry), ("@mvarDiscountOtherSerices", DiscountOtherSerices),
-                       ("@mvarNguoiDung", NguoiDung.ID), ("@mvarCapDo", CapDo), ("@mvarTGTN", TGTN), ("@mvarFlagType", FlagType),
-                       ("@mvarStatus", Status), ("@mvarGhiChu", GhiChu), ("@mvarDayFrom", DayFrom), ("@mvarDayTo", DayTo)}
-            cmd.Parameters.AddWithValue(p.Item1, p.Item2)
-        Next
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("Parent", Parent), ("ComAgent", ComAgent.ID), ("NgayThang", NgayThang), ("DiscountFB", DiscountFB),
+                        ("DiscountRoom", DiscountRoom), ("DiscountMiniBar", DiscountMiniBar), ("DiscountLaundry", DiscountLaundry),
+                        ("DiscountOtherSerices", DiscountOtherSerices), ("NguoiDung", NguoiDung.ID), ("CapDo", CapDo), ("TGTN", TGTN),
+                        ("FlagType", FlagType), ("Status", Status), ("GhiChu", GhiChu), ("DayFrom", DayFrom), ("DayTo", DayTo))
         Return True
     End Function
 
     Public Overrides Function Delete() As Boolean
-        Dim cmd = Command("_Delete")
+        Dim cmd = Procedure("_Delete")
         cmd.Parameters.AddWithValue("@mvarID", ID)
         cmd.ExecuteNonQuery()
         Return True
     End Function
 
     Public Overrides Function Load() As Boolean
-        Dim cmd = Command("_Load")
+        Dim cmd = Procedure("_Load")
         cmd.Parameters.AddWithValue("@mvarID", ID)
         Return Fill(cmd)
     End Function
 
     ''' <summary>Loads the latest discount of the company or agent whose day range holds DayFrom to DayTo; ID stays 0 when none does.</summary>
     Public Function LoadByComAgentAndDay(ByVal nIDComAgent As Integer, ByVal nDayFrom As Integer, ByVal nDayTo As Integer) As Boolean
-        Dim cmd = Command("_Load_ByComAgentAndDay")
+        Dim cmd = Procedure("_Load_ByComAgentAndDay")
         cmd.Parameters.AddWithValue("@mvarComAgent", nIDComAgent)
         cmd.Parameters.AddWithValue("@mvarDayFrom", nDayFrom)
         cmd.Parameters.AddWithValue("@mvarDayTo", nDayTo)

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports PRINOVO
 
 ''' <summary>
@@ -76,30 +75,19 @@ Public Class BLHDiscountGuest
 
     ''' <summary>Inserts the discount (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarGuest", Guest.ID)
-        cmd.Parameters.AddWithValue("@mvarNguoiDung", NguoiDung.ID)
         Dim names = {"NgayThang", "DiscountFB", "DiscountRoom", "DiscountMiniBar", "DiscountLaundry", "DiscountOtherSerices", "CapDo", "TGTN", "FlagType", "Status", "GhiChu"}
         Dim v = Values()
-        For i = 0 To names.Length - 1
-            cmd.Parameters.AddWithValue("@mvar" & names(i), v(i))
-        Next
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, names.Select(Function(n, i) (n, v(i))).Concat({("Guest", CObj(Guest.ID)), ("NguoiDung", NguoiDung.ID)}).ToArray())
         Return True
     End Function
 
     ''' <summary>Loads the discount of ID (rows: ID, guest, user, then the fields in the form's order).</summary>
     Public Overrides Function Load() As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Load", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID)
-        For Each r In ReadRows(cmd)
+        Dim r = LoadRecord(ID)
+        If r IsNot Nothing Then
             Guest.ID = r(1) : NguoiDung.ID = r(2) : NgayThang = r(3) : DiscountFB = r(4) : DiscountRoom = r(5) : DiscountMiniBar = r(6)
             DiscountLaundry = r(7) : DiscountOtherSerices = r(8) : CapDo = r(9) : TGTN = r(10) : FlagType = r(11) : Status = r(12) : GhiChu = r(13)
-        Next
+        End If
         Return True
     End Function
 End Class

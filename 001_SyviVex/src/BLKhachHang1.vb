@@ -13,12 +13,8 @@ Namespace Global.BL05KhachHang1
 
         ''' <summary>Loads the customer of ID (rows: ID, code, name, flag).</summary>
         Public Overrides Function Load() As Boolean
-            Dim cmd As New SqlClient.SqlCommand(TableName & "_Load", DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
-            cmd.Parameters.AddWithValue("@mvarID", ID)
-            For Each row In ReadRows(cmd)
-                Ma = row(1) : Ten = row(2) : FlagType = row(3)
-            Next
+            Dim row = LoadRecord(ID)
+            If row IsNot Nothing Then Ma = row(1) : Ten = row(2) : FlagType = row(3)
             Return True
         End Function
 

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>One exchange rate (table DATA_CHTheoDoiTyGia): its date, the two currencies, the rate and its source.</summary>
 Public Class BLTheoDoiTyGia
     Inherits BLData60.BNHBaseDataClass
@@ -67,22 +65,12 @@ Public Class BLTheoDoiTyGia
 
     ''' <summary>Inserts the rate (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarNgayThang", NgayThang)
-        cmd.Parameters.AddWithValue("@mvarCurrency1", Currency1.ID)
-        cmd.Parameters.AddWithValue("@mvarCurrency2", Currency2.ID)
-        cmd.Parameters.AddWithValue("@mvarGiaTri", GiaTri)
-        cmd.Parameters.AddWithValue("@mvarNguonGoc", NguonGoc)
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("NgayThang", NgayThang), ("Currency1", Currency1.ID), ("Currency2", Currency2.ID), ("GiaTri", GiaTri), ("NguonGoc", NguonGoc))
         Return True
     End Function
 
     Public Overrides Function Delete() As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Delete", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
+        Dim cmd = Procedure("_Delete")
         cmd.Parameters.AddWithValue("@mvarID", ID)
         cmd.ExecuteNonQuery()
         Return True

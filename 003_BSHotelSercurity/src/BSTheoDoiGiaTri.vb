@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports PRINOVO
 
 ''' <summary>
@@ -54,30 +53,18 @@ Public Class BSTheoDoiGiaTri
 
     ''' <summary>Inserts the record (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarNgayThang", NgayThang)
-        cmd.Parameters.AddWithValue("@mvarOldValue", OldValue)
-        cmd.Parameters.AddWithValue("@mvarNewValue", NewValue)
-        cmd.Parameters.AddWithValue("@mvarFlagType", FlagType)
-        cmd.Parameters.AddWithValue("@mvarStatus", Status)
-        cmd.Parameters.AddWithValue("@mvarNguoiDung", NguoiDung.ID)
-        cmd.Parameters.AddWithValue("@mvarTGTN", TGTN)
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("NgayThang", NgayThang), ("OldValue", OldValue), ("NewValue", NewValue), ("FlagType", FlagType),
+                        ("Status", Status), ("NguoiDung", NguoiDung.ID), ("TGTN", TGTN))
         Return True
     End Function
 
     ''' <summary>Loads the record of ID (rows: ID, date, old, new, flag, status, user ID, time of entry) and its user.</summary>
     Public Overrides Function Load() As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Load", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID)
-        For Each row In ReadRows(cmd)
+        Dim row = LoadRecord(ID)
+        If row IsNot Nothing Then
             NgayThang = row(1) : OldValue = row(2) : NewValue = row(3)
             FlagType = row(4) : Status = row(5) : NguoiDung.ID = row(6) : TGTN = row(7)
-        Next
+        End If
         NguoiDung.DBWork = DBWork
         Return NguoiDung.Load()
     End Function

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' One shift (table BS_DATA_TraceShift): its code and date, the user (ID and log-in name) who opened
 ''' it, open and close times, status, flag, who closed it and a note. The empty date is 1/1/1900.
@@ -46,33 +44,19 @@ Public Class BS_DATA_TraceShift
 
     ''' <summary>Inserts the shift (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarShiftCode", ShiftCode)
-        cmd.Parameters.AddWithValue("@mvarNgayThang", NgayThang)
-        cmd.Parameters.AddWithValue("@mvarUserName", UserName)
-        cmd.Parameters.AddWithValue("@mvarUserNameLogin", UserNameLogin)
-        cmd.Parameters.AddWithValue("@mvarOpenTime", OpenTime)
-        cmd.Parameters.AddWithValue("@mvarCloseTime", CloseTime)
-        cmd.Parameters.AddWithValue("@mvarStatus", CInt(Status))
-        cmd.Parameters.AddWithValue("@mvarFlagType", FlagType)
-        cmd.Parameters.AddWithValue("@mvarCloseBy", CloseBy)
-        cmd.Parameters.AddWithValue("@mvarGhiChu", GhiChu)
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("ShiftCode", ShiftCode), ("NgayThang", NgayThang), ("UserName", UserName), ("UserNameLogin", UserNameLogin),
+                        ("OpenTime", OpenTime), ("CloseTime", CloseTime), ("Status", CInt(Status)), ("FlagType", FlagType),
+                        ("CloseBy", CloseBy), ("GhiChu", GhiChu))
         Return True
     End Function
 
     ''' <summary>Loads the shift of ID (rows: ID and the fields in the order above).</summary>
     Public Overrides Function Load() As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Load", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID)
-        For Each row In ReadRows(cmd)
+        Dim row = LoadRecord(ID)
+        If row IsNot Nothing Then
             ShiftCode = row(1) : NgayThang = row(2) : UserName = row(3) : UserNameLogin = row(4) : OpenTime = row(5)
             CloseTime = row(6) : Status = row(7) : FlagType = row(8) : CloseBy = row(9) : GhiChu = row(10)
-        Next
+        End If
         Return True
     End Function
 End Class

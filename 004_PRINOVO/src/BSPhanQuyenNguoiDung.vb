@@ -33,13 +33,7 @@ Public Class BSPhanQuyenNguoiDung
 
     ''' <summary>Stores this right of Parent: inserts it (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlClient.SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarParent", Parent.ID)
-        cmd.Parameters.AddWithValue("@mvarQuyen", Quyen.ID)
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("Parent", Parent.ID), ("Quyen", Quyen.ID))
         Return True
     End Function
 

@@ -48,14 +48,7 @@ Public Class BSThoiGianTruyNhap
 
     ''' <summary>Inserts (output @mvarID) or updates the record; an empty time is stored as NULL.</summary>
     Public Overrides Function Save() As Boolean
-        Dim cmd As New SqlClient.SqlCommand(TableName & If(ID = 0, "_Insert", "_Update"), DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        cmd.Parameters.AddWithValue("@mvarUserName", UserName.ID)
-        cmd.Parameters.AddWithValue("@mvarLogIn", If(LogIn = Nothing, DBNull.Value, CObj(LogIn)))
-        cmd.Parameters.AddWithValue("@mvarLogOut", If(LogOut = Nothing, DBNull.Value, CObj(LogOut)))
-        cmd.ExecuteNonQuery()
-        ID = cmd.Parameters("@mvarID").Value
+        ID = SaveRecord(ID, ("UserName", UserName.ID), ("LogIn", If(LogIn = Nothing, Nothing, CObj(LogIn))), ("LogOut", If(LogOut = Nothing, Nothing, CObj(LogOut))))
         Return True
     End Function
 

@@ -31,13 +31,7 @@ Public Class BLMaTenParent
     End Property
 
     Public Overrides Function Save() As Boolean
-        Try
-            ID = SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("Parent", If(Parent Is Nothing, 0, Parent.ID)))
-            Return True
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
+        Return SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("Parent", If(Parent Is Nothing, 0, Parent.ID)))
     End Function
 
     Public Overrides Function Delete() As Boolean

@@ -105,17 +105,24 @@ Public Class BNHBaseDataClass
     End Function
 
     ''' <summary>
-    ''' Stores a record: TableName_Insert when ID is 0 (the new ID comes back in the output @mvarID),
-    ''' else TableName_Update; each value goes in as @mvar and its name (Nothing as NULL). Returns the ID.
+    ''' Stores a record: TableName_Insert when ID is 0 (the new ID comes back into ID from the output
+    ''' @mvarID), else TableName_Update; each value goes in as @mvar and its name (Nothing as NULL). An
+    ''' error is shown and gives False.
     ''' </summary>
-    Protected Function SaveRecord(ByVal ID As Integer, ParamArray Values As (Name As String, Value As Object)()) As Integer
-        Dim cmd = Procedure(If(ID = 0, "_Insert", "_Update"))
-        cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
-        For Each v In Values
-            cmd.Parameters.AddWithValue("@mvar" & v.Name, If(v.Value, DBNull.Value))
-        Next
-        cmd.ExecuteNonQuery()
-        Return cmd.Parameters("@mvarID").Value
+    Protected Function SaveRecord(ByRef ID As Integer, ParamArray Values As (Name As String, Value As Object)()) As Boolean
+        Try
+            Dim cmd = Procedure(If(ID = 0, "_Insert", "_Update"))
+            cmd.Parameters.AddWithValue("@mvarID", ID).Direction = If(ID = 0, ParameterDirection.Output, ParameterDirection.Input)
+            For Each v In Values
+                cmd.Parameters.AddWithValue("@mvar" & v.Name, If(v.Value, DBNull.Value))
+            Next
+            cmd.ExecuteNonQuery()
+            ID = cmd.Parameters("@mvarID").Value
+            Return True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
     End Function
 
     ''' <summary>The row of TableName_Load for ID, or Nothing when there is none.</summary>

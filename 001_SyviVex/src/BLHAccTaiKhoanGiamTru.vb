@@ -56,9 +56,8 @@ Namespace Global.BLData60.BLHTableAccountant
 
         ''' <summary>Inserts the account (output @mvarID) or updates it.</summary>
         Public Overrides Function Save() As Boolean
-            ID = SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("ParentOwners", ParentOwners), ("FlagType", FlagType),
+            Return SaveRecord(ID, ("Ma", Ma), ("Ten", Ten), ("GhiChu", GhiChu), ("ParentOwners", ParentOwners), ("FlagType", FlagType),
                             ("Status", Status), ("CapDo", CapDo), ("TGTN", TGTN), ("NguoiDung", NguoiDung.ID))
-            Return True
         End Function
 
         ''' <summary>Loads the account of ID (rows: ID, then the fields in the order Save sends them).</summary>

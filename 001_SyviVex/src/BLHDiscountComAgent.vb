@@ -48,11 +48,10 @@ Public Class BLHDiscountComAgent
 
     ''' <summary>Inserts the discount (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("Parent", Parent), ("ComAgent", ComAgent.ID), ("NgayThang", NgayThang), ("DiscountFB", DiscountFB),
+        Return SaveRecord(ID, ("Parent", Parent), ("ComAgent", ComAgent.ID), ("NgayThang", NgayThang), ("DiscountFB", DiscountFB),
                         ("DiscountRoom", DiscountRoom), ("DiscountMiniBar", DiscountMiniBar), ("DiscountLaundry", DiscountLaundry),
                         ("DiscountOtherSerices", DiscountOtherSerices), ("NguoiDung", NguoiDung.ID), ("CapDo", CapDo), ("TGTN", TGTN),
                         ("FlagType", FlagType), ("Status", Status), ("GhiChu", GhiChu), ("DayFrom", DayFrom), ("DayTo", DayTo))
-        Return True
     End Function
 
     Public Overrides Function Delete() As Boolean

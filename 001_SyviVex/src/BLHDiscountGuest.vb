@@ -77,8 +77,7 @@ Public Class BLHDiscountGuest
     Public Overrides Function Save() As Boolean
         Dim names = {"NgayThang", "DiscountFB", "DiscountRoom", "DiscountMiniBar", "DiscountLaundry", "DiscountOtherSerices", "CapDo", "TGTN", "FlagType", "Status", "GhiChu"}
         Dim v = Values()
-        ID = SaveRecord(ID, names.Select(Function(n, i) (n, v(i))).Concat({("Guest", CObj(Guest.ID)), ("NguoiDung", NguoiDung.ID)}).ToArray())
-        Return True
+        Return SaveRecord(ID, names.Select(Function(n, i) (n, v(i))).Concat({("Guest", CObj(Guest.ID)), ("NguoiDung", NguoiDung.ID)}).ToArray())
     End Function
 
     ''' <summary>Loads the discount of ID (rows: ID, guest, user, then the fields in the form's order).</summary>

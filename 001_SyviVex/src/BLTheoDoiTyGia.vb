@@ -65,8 +65,7 @@ Public Class BLTheoDoiTyGia
 
     ''' <summary>Inserts the rate (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("NgayThang", NgayThang), ("Currency1", Currency1.ID), ("Currency2", Currency2.ID), ("GiaTri", GiaTri), ("NguonGoc", NguonGoc))
-        Return True
+        Return SaveRecord(ID, ("NgayThang", NgayThang), ("Currency1", Currency1.ID), ("Currency2", Currency2.ID), ("GiaTri", GiaTri), ("NguonGoc", NguonGoc))
     End Function
 
     Public Overrides Function Delete() As Boolean

@@ -53,9 +53,8 @@ Public Class BSTheoDoiGiaTri
 
     ''' <summary>Inserts the record (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("NgayThang", NgayThang), ("OldValue", OldValue), ("NewValue", NewValue), ("FlagType", FlagType),
+        Return SaveRecord(ID, ("NgayThang", NgayThang), ("OldValue", OldValue), ("NewValue", NewValue), ("FlagType", FlagType),
                         ("Status", Status), ("NguoiDung", NguoiDung.ID), ("TGTN", TGTN))
-        Return True
     End Function
 
     ''' <summary>Loads the record of ID (rows: ID, date, old, new, flag, status, user ID, time of entry) and its user.</summary>

@@ -44,10 +44,9 @@ Public Class BS_DATA_TraceShift
 
     ''' <summary>Inserts the shift (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("ShiftCode", ShiftCode), ("NgayThang", NgayThang), ("UserName", UserName), ("UserNameLogin", UserNameLogin),
+        Return SaveRecord(ID, ("ShiftCode", ShiftCode), ("NgayThang", NgayThang), ("UserName", UserName), ("UserNameLogin", UserNameLogin),
                         ("OpenTime", OpenTime), ("CloseTime", CloseTime), ("Status", CInt(Status)), ("FlagType", FlagType),
                         ("CloseBy", CloseBy), ("GhiChu", GhiChu))
-        Return True
     End Function
 
     ''' <summary>Loads the shift of ID (rows: ID and the fields in the order above).</summary>

@@ -33,8 +33,7 @@ Public Class BSPhanQuyenNguoiDung
 
     ''' <summary>Stores this right of Parent: inserts it (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("Parent", Parent.ID), ("Quyen", Quyen.ID))
-        Return True
+        Return SaveRecord(ID, ("Parent", Parent.ID), ("Quyen", Quyen.ID))
     End Function
 
     ''' <summary>Binds the rights form: its user or group combo and its list of rights.</summary>

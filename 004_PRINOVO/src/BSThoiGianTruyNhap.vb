@@ -48,8 +48,7 @@ Public Class BSThoiGianTruyNhap
 
     ''' <summary>Inserts (output @mvarID) or updates the record; an empty time is stored as NULL.</summary>
     Public Overrides Function Save() As Boolean
-        ID = SaveRecord(ID, ("UserName", UserName.ID), ("LogIn", If(LogIn = Nothing, Nothing, CObj(LogIn))), ("LogOut", If(LogOut = Nothing, Nothing, CObj(LogOut))))
-        Return True
+        Return SaveRecord(ID, ("UserName", UserName.ID), ("LogIn", If(LogIn = Nothing, Nothing, CObj(LogIn))), ("LogOut", If(LogOut = Nothing, Nothing, CObj(LogOut))))
     End Function
 
     ''' <summary>Adds a row: user, group, log-in, log-out (blank when empty); Tag is this object.</summary>

@@ -1,44 +1,19 @@
-Imports System.Data.SqlClient
-
 ''' <summary>A code/name list (BLMaTenParent entries) of one table, loaded from TableName_Load_All.</summary>
 Public Class BLColMaTenParent
-    Inherits BNHBaseDataClass
-    Implements IEnumerable
-    Private ReadOnly mCol As New SortedList
+    Inherits BNHColByCount(Of BLMaTenParent)
 
     Public Sub New()
+        MyBase.New(Function(x) x.Count)
     End Sub
 
     Public Sub New(ByVal Table As String)
+        Me.New()
         TableName = Table
     End Sub
 
-    Public Sub Add(ByVal mObj As BLMaTenParent)
-        mCol.Add(mObj.Count, mObj)
-    End Sub
-
-    Public Sub Remove(ByVal mObj As BLMaTenParent)
-        mCol.Remove(mObj.Count)
-    End Sub
-
-    Public Sub RemoveAll()
-        mCol.Clear()
-    End Sub
-
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return mCol.Values.GetEnumerator
-    End Function
-
     Public Function LoadAll() As Boolean
         Try
-            Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
+            Dim cmd = Procedure("_Load_All")
             Dim rows = ReadRows(cmd)
             mCol.Clear()
             Dim byID As New Dictionary(Of Integer, BLMaTenParent)

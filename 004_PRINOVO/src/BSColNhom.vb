@@ -1,48 +1,20 @@
-Imports System.Data.SqlClient
-
 ''' <summary>The groups of users, kept by each group's Count; loaded from TableName_Load_All.</summary>
 Public Class BSColNhom
-    Inherits BLData60.BNHBaseDataClass
-    Implements IEnumerable
-
-    Private mCol As SortedList
+    Inherits BLData60.BNHColByCount(Of BSNhom)
 
     Public Sub New()
-        mCol = New SortedList
+        MyBase.New(Function(x) x.Count)
         TableName = "BS_DMUC_Nhom"
     End Sub
 
-    Public Sub Add(ByRef mObj As BSNhom)
-        Try
-            mCol.Add(mObj.Count, mObj)
-        Catch Exp As Exception
-            MessageBox.Show(Exp.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
+    ''' <summary>Removes the entry kept under mObj's Count, whatever its type (BSSubFunction.DeleteUsers passes a user).</summary>
+    Public Overloads Sub Remove(ByVal mObj As Object)
+        mCol.Remove(mObj.Count)
     End Sub
-
-    Public Sub Remove(ByRef mObj As Object)
-        mCol.Remove(mObj.Count())
-    End Sub
-
-    Public Sub RemoveAll()
-        mCol.Clear()
-    End Sub
-
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return mCol.Values.GetEnumerator
-    End Function
 
     Public Function LoadAll() As Boolean
-        Dim mCom As New SqlCommand(TableName & "_Load_All", DBWork)
         Try
-            mCom.CommandType = CommandType.StoredProcedure
-            Dim oRows = ReadRows(mCom)
+            Dim oRows = ReadRows(Procedure("_Load_All"))
             mCol.Clear()
             For Each mRow As Object() In oRows
                 Dim mObj As New BSNhom(TableName)

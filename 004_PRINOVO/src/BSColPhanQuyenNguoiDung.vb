@@ -1,32 +1,11 @@
-Imports System.Data.SqlClient
-
 ''' <summary>The rights of one user (BS_DMUC_QuyenNguoiDung) or one group (BS_DMUC_QuyenNhom).</summary>
 Public Class BSColPhanQuyenNguoiDung
-    Inherits BLData60.BNHBaseDataClass
-    Implements IEnumerable
-    Private ReadOnly mCol As New SortedList
+    Inherits BLData60.BNHColByCount(Of BSPhanQuyenNguoiDung)
 
     Public Sub New(ByVal Table As String)
+        MyBase.New(Function(x) x.Count)
         TableName = Table
     End Sub
-
-    Public Sub Add(ByVal mObj As BSPhanQuyenNguoiDung)
-        mCol.Add(mObj.Count, mObj)
-    End Sub
-
-    Public Sub Remove(ByVal mObj As BSPhanQuyenNguoiDung)
-        mCol.Remove(mObj.Count)
-    End Sub
-
-    Public Sub RemoveAll()
-        mCol.Clear()
-    End Sub
-
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
 
     ''' <summary>The right at position nPos, in the order the rights were added.</summary>
     Default Public ReadOnly Property Item(ByVal nPos As Integer) As BSPhanQuyenNguoiDung
@@ -35,14 +14,9 @@ Public Class BSColPhanQuyenNguoiDung
         End Get
     End Property
 
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return mCol.Values.GetEnumerator
-    End Function
-
     ''' <summary>Loads the rights of the user or group ParentID (its rows: ID, parent, right, code, name).</summary>
     Public Function LoadByParent(ByVal ParentID As Integer) As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Load_ByParent", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
+        Dim cmd = Procedure("_Load_ByParent")
         cmd.Parameters.AddWithValue("@mvarParent", ParentID)
         mCol.Clear()
         Using reader = cmd.ExecuteReader()
@@ -59,8 +33,7 @@ Public Class BSColPhanQuyenNguoiDung
 
     ''' <summary>Stores these rights as all the rights of mOwner (a user or a group): its old rows go first.</summary>
     Public Function SaveByParent(ByVal mOwner As Object) As Boolean
-        Dim cmd As New SqlCommand(TableName & "_Delete_ByParent", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
+        Dim cmd = Procedure("_Delete_ByParent")
         cmd.Parameters.AddWithValue("@mvarParent", mOwner.ID)
         cmd.ExecuteNonQuery()
         For Each mObj As BSPhanQuyenNguoiDung In mCol.Values

@@ -177,12 +177,13 @@ Public Class frmMain
     End Sub
 
     Private Sub ShowLatestRate()
+        Dim list = Currencies()
         Ask("Currency 1", Sub(d1, d2, c1) Ask("Currency 2", Sub(e1, e2, c2)
                                                                  Dim rate As Double
                                                                  If SyviVex.BHMSubFunctions.GetLastesExchangeRate(rate, DBWork, c1.ID, c2.ID) Then
                                                                      MessageBox.Show(c1.Ma & "/" & c2.Ma & ": " & rate, "Latest rate")
                                                                  End If
-                                                             End Sub, Currencies(), False), Currencies(), False)
+                                                             End Sub, list, False), list, False)
     End Sub
 
     ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew, another row Open; each button runs its action on the list.</summary>

@@ -9,8 +9,7 @@ Public Class BLColIndex
 
     ''' <summary>Loads every entry (rows: ID, code, name).</summary>
     Public Function LoadAll() As Boolean
-        Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_All", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
+        Dim cmd = Procedure("_Load_All")
         mCol.Clear()
         For Each row In ReadRows(cmd)
             mCol.Add(New BLIndex(TableName) With {.DBWork = DBWork, .DataIOMethod = DataIOMethod, .ID = row(0), .Ma = row(1), .Ten = row(2)})

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' One entry of a code/name list (for example a right of BS_DMUC_Quyen): ID, code (Ma), name (Ten),
 ''' note (GhiChu) and the entry it belongs to (Parent), stored through TableName_* procedures.

@@ -85,7 +85,7 @@ Public Class BNHBaseDataClass
     End Property
 
     ''' <summary>Runs the command and reads every row of its result into an array of the row's values.</summary>
-    Protected Shared Function ReadRows(ByVal cmd As SqlCommand) As List(Of Object())
+    Protected Shared Function ReadRows(ByVal cmd As Common.DbCommand) As List(Of Object())
         Dim rows As New List(Of Object())
         Using reader = cmd.ExecuteReader()
             While reader.Read()

@@ -21,8 +21,7 @@ Namespace Global.BFOGuest05
 
         ''' <summary>Loads every guest (rows: ID, name).</summary>
         Public Function LoadAll() As Boolean
-            Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_All", DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
+            Dim cmd = Procedure("_Load_All")
             mCol.Clear()
             For Each row In ReadRows(cmd)
                 mCol.Add(New BFOGuest With {.DBWork = DBWork, .ID = row(0), .HoTen = row(1)})

@@ -34,8 +34,7 @@ Namespace Global.BL05KhachHang1
 
         ''' <summary>Loads the customers whose FlagType is the one given (all of them for 0); mObjParent is not read.</summary>
         Public Function LoadByFlagType(ByVal FlagType As Integer, ByVal mObjParent As Object) As Boolean
-            Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_ByFlagType", DBWork)
-            cmd.CommandType = CommandType.StoredProcedure
+            Dim cmd = Procedure("_Load_ByFlagType")
             cmd.Parameters.AddWithValue("@mvarFlagType", FlagType)
             mCol.Clear()
             For Each row In ReadRows(cmd)

@@ -268,14 +268,14 @@ Public Class DATA_FOLogKeyCard_CLS
         m_DateIn = v(11) : m_DateOut = v(12) : m_TGTN = v(13) : m_NguoiDung.ID = v(14) : m_CapDo = v(15) : m_GhiChu = If(v(16), "")
     End Sub
 
-    ''' <summary>The stored procedure TableName_Suffix on DBWork, or on ACCWork for the Access overloads.</summary>
-    Private Function Command(ByVal Suffix As String, ByVal IsAccess As Boolean) As Common.DbCommand
-        Dim cmd As Common.DbCommand = If(IsAccess, New OleDb.OleDbCommand(TableName & Suffix, ACCWork), New SqlCommand(TableName & Suffix, DBWork))
+    ''' <summary>The stored procedure TableName_Suffix of Owner (a record or the log) on its DBWork, or on its ACCWork for the Access overloads.</summary>
+    Friend Shared Function Command(ByVal Owner As BNHBaseDataClass, ByVal Suffix As String, ByVal IsAccess As Boolean) As Common.DbCommand
+        Dim cmd As Common.DbCommand = If(IsAccess, New OleDb.OleDbCommand(Owner.TableName & Suffix, Owner.ACCWork), New SqlCommand(Owner.TableName & Suffix, Owner.DBWork))
         cmd.CommandType = CommandType.StoredProcedure
         Return cmd
     End Function
 
-    Private Shared Sub Param(ByVal cmd As Common.DbCommand, ByVal Name As String, ByVal Value As Object)
+    Friend Shared Sub Param(ByVal cmd As Common.DbCommand, ByVal Name As String, ByVal Value As Object)
         Dim p = cmd.CreateParameter()
         p.ParameterName = Name
         p.Value = If(Value, DBNull.Value)
@@ -285,7 +285,7 @@ Public Class DATA_FOLogKeyCard_CLS
 
     Private Function LoadBy(ByVal Suffix As String, ByVal Name As String, ByVal Value As Object, ByVal IsAccess As Boolean) As Boolean
         Try
-            Dim cmd = Command(Suffix, IsAccess)
+            Dim cmd = Command(Me, Suffix, IsAccess)
             Param(cmd, Name, Value)
             Return LoadFromRecord(cmd.ExecuteReader())
         Catch ex As Exception
@@ -313,7 +313,7 @@ Public Class DATA_FOLogKeyCard_CLS
     ''' </summary>
     Private Function SaveTo(ByVal IsAccess As Boolean) As Boolean
         Try
-            Dim cmd = Command(If(n_ID = 0, "_Insert", "_Update"), IsAccess)
+            Dim cmd = Command(Me, If(n_ID = 0, "_Insert", "_Update"), IsAccess)
             If n_ID <> 0 OrElse Not IsAccess Then Param(cmd, "@mvarID", n_ID)
             If n_ID = 0 AndAlso Not IsAccess Then cmd.Parameters("@mvarID").Direction = ParameterDirection.Output
             For Each p In {("FOServer", CObj(m_FOServer)), ("IsValid", n_IsValid), ("RoomPass", s_Roompass), ("IsCopyKey", n_IsCopyKey),
@@ -441,7 +441,7 @@ Public Class DATA_FOLogKeyCard_CLS
     Private Function Execute(ByVal Suffix As String, ByVal IsAccess As Boolean, ByVal Name As String, ByVal Value As Object, Optional ByVal Name2 As String = Nothing, Optional ByVal Value2 As Object = Nothing) As Boolean
         If n_ID = 0 Then Return True
         Try
-            Dim cmd = Command(Suffix, IsAccess)
+            Dim cmd = Command(Me, Suffix, IsAccess)
             Param(cmd, Name, Value)
             If Name2 IsNot Nothing Then Param(cmd, Name2, Value2)
             cmd.ExecuteNonQuery()

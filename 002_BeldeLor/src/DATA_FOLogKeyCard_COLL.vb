@@ -112,23 +112,11 @@ Public Class DATA_FOLogKeyCard_COLL
     ''' <summary>Runs TableName_Suffix and adds an item for each row; it does not clear the collection first.</summary>
     Private Function LoadRows(ByVal Suffix As String, ByVal IsAccess As Boolean, ParamArray NamesAndValues As Object()) As Boolean
         Try
-            Dim cmd As Common.DbCommand = If(IsAccess, New OleDb.OleDbCommand(TableName & Suffix, ACCWork), New SqlClient.SqlCommand(TableName & Suffix, DBWork))
-            cmd.CommandType = CommandType.StoredProcedure
+            Dim cmd = DATA_FOLogKeyCard_CLS.Command(Me, Suffix, IsAccess)
             For i = 0 To NamesAndValues.Length - 1 Step 2
-                Dim p = cmd.CreateParameter()
-                p.ParameterName = NamesAndValues(i)
-                p.Value = NamesAndValues(i + 1)
-                cmd.Parameters.Add(p)
+                DATA_FOLogKeyCard_CLS.Param(cmd, NamesAndValues(i), NamesAndValues(i + 1))
             Next
-            Dim rows As New ArrayList
-            Using reader = cmd.ExecuteReader()
-                While reader.Read()
-                    Dim row(reader.FieldCount - 1) As Object
-                    reader.GetValues(row)
-                    rows.Add(row)
-                End While
-            End Using
-            For Each row As Object() In rows
+            For Each row In ReadRows(cmd)
                 Dim mObj As DATA_FOLogKeyCard_CLS = Nothing
                 If IsAccess Then LoadFromDataReaderByParent(mObj, row, True) Else LoadFromDataReaderByParent(mObj, row)
                 Add(mObj)

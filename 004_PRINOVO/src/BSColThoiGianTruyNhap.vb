@@ -20,8 +20,7 @@ Public Class BSColThoiGianTruyNhap
 
     ''' <summary>Loads the access times whose log-in falls between the two dates (rows: ID, user ID, log-in, log-out).</summary>
     Public Function LoadByLogIn(ByVal NgayDau As Date, ByVal NgayCuoi As Date) As Boolean
-        Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_ByLogIn", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
+        Dim cmd = Procedure("_Load_ByLogIn")
         cmd.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
         cmd.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
         mCol.Clear()

@@ -130,7 +130,11 @@ Public Class frmMain
         Dim rates = Prepared(New SyviVex.BLColTheoDoiTyGia)
         Load(rates)
         ShowList("Exchange rates", {"Ngày", "Tiền tệ 1", "Tiền tệ 2", "Tỷ giá", "Nguồn"}, Sub(lv) rates.ShowToListView(lv, True),
-                 Sub() Prepared(New SyviVex.BLColTheoDoiTyGia).InputData(Currencies(), "Exchange rates"))
+                 Sub(lv)
+                     Dim added = Prepared(New SyviVex.BLColTheoDoiTyGia)
+                     added.InputData(Currencies(), "Exchange rates")
+                     added.ShowToListView(lv)
+                 End Sub)
     End Sub
 
     Private Shared Function Customers() As BL05KhachHang1.BLColKhachHang1
@@ -170,9 +174,16 @@ Public Class frmMain
         Load(cards)
         ShowList("Key cards", {"Phòng", "Khách", "Số thẻ", "Ngày đến", "Ngày đi", "Trạng thái", "Người dùng", "Thời gian", "Ghi chú"},
                  Sub(lv) BeldeLor.DATA_FOLogKeyCard_Ctrl.ShowToListView(cards, lv, True),
-                 Sub() BeldeLor.DATA_FOLogKeyCard_Ctrl.InputData(Prepared(New BeldeLor.DATA_FOLogKeyCard_COLL), UserLogin, "Key cards"),
-                 Open:=Sub(card)
-                           If BeldeLor.DATA_FOLogKeyCard_Ctrl.Show(card, "Key card", UserLogin) Then card.Save()
+                 Sub(lv)
+                     Dim added = Prepared(New BeldeLor.DATA_FOLogKeyCard_COLL)
+                     BeldeLor.DATA_FOLogKeyCard_Ctrl.InputData(added, UserLogin, "Key cards")
+                     BeldeLor.DATA_FOLogKeyCard_Ctrl.ShowToListView(added, lv)
+                 End Sub,
+                 Open:=Sub(item)
+                           Dim card As BeldeLor.DATA_FOLogKeyCard_CLS = item.Tag
+                           If BeldeLor.DATA_FOLogKeyCard_Ctrl.Show(card, "Key card", UserLogin) AndAlso card.Save() Then
+                               BeldeLor.DATA_FOLogKeyCard_Ctrl.ShowToListView(card, item.ListView, item.Index)
+                           End If
                        End Sub)
     End Sub
 
@@ -186,9 +197,9 @@ Public Class frmMain
                                                              End Sub, list, False), list, False)
     End Sub
 
-    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew, another row Open; each button runs its action on the list.</summary>
-    Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action = Nothing,
-                         Optional ByVal Buttons As (Text As String, Click As Action(Of ListView))() = Nothing, Optional ByVal Open As Action(Of Object) = Nothing)
+    ''' <summary>A list window in the main window: one column per header, filled by Fill; double-clicking the add-new row runs AddNew on the list (which appends what it entered), another row Open on that row (which redraws it); each button runs its action on the list.</summary>
+    Private Sub ShowList(ByVal Caption As String, ByVal Headers As String(), ByVal Fill As Action(Of ListView), Optional ByVal AddNew As Action(Of ListView) = Nothing,
+                         Optional ByVal Buttons As (Text As String, Click As Action(Of ListView))() = Nothing, Optional ByVal Open As Action(Of ListViewItem) = Nothing)
         Dim lv As New ListView With {.View = View.Details, .Dock = DockStyle.Fill, .FullRowSelect = True}
         For Each header In Headers
             lv.Columns.Add(header, 120)
@@ -198,9 +209,9 @@ Public Class frmMain
                                        If lv.SelectedItems.Count = 0 Then Return
                                        Dim tag = lv.SelectedItems(0).Tag
                                        If TypeOf tag Is String Then
-                                           If AddNew IsNot Nothing Then AddNew()
+                                           If AddNew IsNot Nothing Then AddNew(lv)
                                        ElseIf Open IsNot Nothing Then
-                                           Open(tag)
+                                           Open(lv.SelectedItems(0))
                                        End If
                                    End Sub
         Dim frm As New Form With {.Text = Caption, .MdiParent = Me, .Size = New Size(900, 400)}

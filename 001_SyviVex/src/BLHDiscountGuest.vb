@@ -7,7 +7,17 @@ Imports PRINOVO
 Public Class BLHDiscountGuest
     Inherits BLData60.BNHBaseDataClass
     Private mForm As Object
-    Private ReadOnly mBoxes As New List(Of TextBox)
+    Private WithEvents txtNgayThang As TextBox
+    Private WithEvents txtDiscountFB As TextBox
+    Private WithEvents txtDiscountRoom As TextBox
+    Private WithEvents txtDiscountMiniBar As TextBox
+    Private WithEvents txtDiscountLaundry As TextBox
+    Private WithEvents txtDiscountOtherSerices As TextBox
+    Private WithEvents txtCapDo As TextBox
+    Private WithEvents txtTGTN As TextBox
+    Private WithEvents txtFlagType As TextBox
+    Private WithEvents txtStatus As TextBox
+    Private WithEvents txtGhiChu As TextBox
     Public Property ID As Integer
     Public Property Guest As New BFOGuest05.BFOGuest
     Public Property NgayThang As Date = Date.Today
@@ -30,44 +40,39 @@ Public Class BLHDiscountGuest
     ''' <summary>Binds frmDiscountGuest's boxes; a change of text in one enables OK.</summary>
     Public Function SetControlToObject(ByVal frm As Object) As Boolean
         mForm = frm
-        mBoxes.Clear()
-        For Each name In {"txtNgayThang", "txtDiscountFB", "txtDiscountRoom", "txtDiscountMiniBar", "txtDiscountLaundry",
-                          "txtDiscountOtherSerices", "txtCapDo", "txtTGTN", "txtFlagType", "txtStatus", "txtGhiChu"}
-            Dim box As TextBox = CallByName(frm, name, CallType.Get)
-            mBoxes.Add(box)
-            AddHandler box.TextChanged, AddressOf Box_TextChanged
-        Next
+        txtNgayThang = frm.txtNgayThang : txtDiscountFB = frm.txtDiscountFB : txtDiscountRoom = frm.txtDiscountRoom
+        txtDiscountMiniBar = frm.txtDiscountMiniBar : txtDiscountLaundry = frm.txtDiscountLaundry : txtDiscountOtherSerices = frm.txtDiscountOtherSerices
+        txtCapDo = frm.txtCapDo : txtTGTN = frm.txtTGTN : txtFlagType = frm.txtFlagType : txtStatus = frm.txtStatus : txtGhiChu = frm.txtGhiChu
         Return True
     End Function
 
-    Private Sub Box_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If sender.Text.Trim <> "" AndAlso mForm.mObject Is Me Then mForm.cmdOk.Enabled = True
+    Private Sub txt_KeyChange(ByVal sender As Object, ByVal e As EventArgs) Handles txtNgayThang.TextChanged, txtDiscountFB.TextChanged, txtDiscountRoom.TextChanged,
+            txtDiscountMiniBar.TextChanged, txtDiscountLaundry.TextChanged, txtDiscountOtherSerices.TextChanged, txtCapDo.TextChanged, txtTGTN.TextChanged,
+            txtFlagType.TextChanged, txtStatus.TextChanged, txtGhiChu.TextChanged
+        If sender.Text.Trim <> "" Then mForm.cmdOk.Enabled = True
     End Sub
-
-    Private Function Values() As Object()
-        Return {NgayThang, DiscountFB, DiscountRoom, DiscountMiniBar, DiscountLaundry, DiscountOtherSerices, CapDo, TGTN, FlagType, Status, GhiChu}
-    End Function
 
     ''' <summary>Writes the fields into the boxes and picks the guest and the user in their combos.</summary>
     Public Function ShowObject() As Boolean
-        Dim v = Values()
-        For i = 0 To mBoxes.Count - 1
-            mBoxes(i).Text = If(TypeOf v(i) Is Date, CDate(v(i)).ToString, CStr(v(i)))
+        txtNgayThang.Text = NgayThang.ToString : txtDiscountFB.Text = DiscountFB.ToString : txtDiscountRoom.Text = DiscountRoom.ToString
+        txtDiscountMiniBar.Text = DiscountMiniBar.ToString : txtDiscountLaundry.Text = DiscountLaundry.ToString : txtDiscountOtherSerices.Text = DiscountOtherSerices.ToString
+        txtCapDo.Text = CapDo.ToString : txtTGTN.Text = TGTN.ToString : txtFlagType.Text = FlagType.ToString : txtStatus.Text = Status.ToString : txtGhiChu.Text = GhiChu
+        For Each item In mForm.cboGuest.Items
+            If item.ID = Guest.ID AndAlso Guest.ID <> 0 Then mForm.cboGuest.SelectedItem = item
         Next
-        For Each pick In {(CObj(mForm.cboGuest), Guest.ID), (CObj(mForm.cboNguoiDung), NguoiDung.ID)}
-            For Each item In pick.Item1.Items
-                If item.ID = pick.Item2 AndAlso pick.Item2 <> 0 Then pick.Item1.SelectedItem = item
-            Next
+        For Each item In mForm.cboNguoiDung.Items
+            If item.ID = NguoiDung.ID AndAlso NguoiDung.ID <> 0 Then mForm.cboNguoiDung.SelectedItem = item
         Next
         Return True
     End Function
 
     ''' <summary>Takes the boxes (dates checked by the form; a blank number is 0, a blank time of entry is now) and the combos' picks.</summary>
     Public Function TakeObject() As Boolean
-        Dim t = mBoxes.Select(Function(b) b.Text.Trim).ToArray()
-        NgayThang = If(t(0) = "", Date.Today, CDate(t(0)))
-        DiscountFB = Val(t(1)) : DiscountRoom = Val(t(2)) : DiscountMiniBar = Val(t(3)) : DiscountLaundry = Val(t(4)) : DiscountOtherSerices = Val(t(5))
-        CapDo = Val(t(6)) : TGTN = If(t(7) = "", Date.Now, CDate(t(7))) : FlagType = Val(t(8)) : Status = Val(t(9)) : GhiChu = t(10)
+        NgayThang = If(txtNgayThang.Text.Trim = "", Date.Today, CDate(txtNgayThang.Text.Trim))
+        DiscountFB = Val(txtDiscountFB.Text) : DiscountRoom = Val(txtDiscountRoom.Text) : DiscountMiniBar = Val(txtDiscountMiniBar.Text)
+        DiscountLaundry = Val(txtDiscountLaundry.Text) : DiscountOtherSerices = Val(txtDiscountOtherSerices.Text)
+        CapDo = Val(txtCapDo.Text) : TGTN = If(txtTGTN.Text.Trim = "", Date.Now, CDate(txtTGTN.Text.Trim))
+        FlagType = Val(txtFlagType.Text) : Status = Val(txtStatus.Text) : GhiChu = txtGhiChu.Text.Trim
         If mForm.cboGuest.SelectedItem IsNot Nothing Then Guest = mForm.cboGuest.SelectedItem
         If mForm.cboNguoiDung.SelectedItem IsNot Nothing Then NguoiDung = mForm.cboNguoiDung.SelectedItem
         Return True
@@ -75,9 +80,9 @@ Public Class BLHDiscountGuest
 
     ''' <summary>Inserts the discount (output @mvarID) or updates it.</summary>
     Public Overrides Function Save() As Boolean
-        Dim names = {"NgayThang", "DiscountFB", "DiscountRoom", "DiscountMiniBar", "DiscountLaundry", "DiscountOtherSerices", "CapDo", "TGTN", "FlagType", "Status", "GhiChu"}
-        Dim v = Values()
-        Return SaveRecord(ID, names.Select(Function(n, i) (n, v(i))).Concat({("Guest", CObj(Guest.ID)), ("NguoiDung", NguoiDung.ID)}).ToArray())
+        Return SaveRecord(ID, ("NgayThang", NgayThang), ("DiscountFB", DiscountFB), ("DiscountRoom", DiscountRoom), ("DiscountMiniBar", DiscountMiniBar),
+                          ("DiscountLaundry", DiscountLaundry), ("DiscountOtherSerices", DiscountOtherSerices), ("CapDo", CapDo), ("TGTN", TGTN),
+                          ("FlagType", FlagType), ("Status", Status), ("GhiChu", GhiChu), ("Guest", Guest.ID), ("NguoiDung", NguoiDung.ID))
     End Function
 
     ''' <summary>Loads the discount of ID (rows: ID, guest, user, then the fields in the form's order).</summary>

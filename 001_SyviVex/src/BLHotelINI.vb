@@ -910,6 +910,7 @@ Public Class BLHotelINI
             Next k
          End With
          OutStream.Close()
+         Save = True
       Catch excp As Exception
          Save = False
          ' A failed write is reported to the user in a message box instead of being raised to the

@@ -124,7 +124,7 @@ NormalExit:
     Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         If CheckValid() = False Then Exit Sub
 
-        mvarObjCurrent.TakeObject()
+        If mvarObjCurrent.TakeObject() = False Then Exit Sub
 
         If mvarInputData = True Then
             mvarObjCurrent.DBWork = mvarCol.DBWork

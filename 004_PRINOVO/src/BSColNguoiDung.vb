@@ -365,7 +365,7 @@ Public Class BSColNguoiDung
                 .InputData = True
                 .IsSaveInput = bIsSaveInput
                 .Col = Me
-                .mObject = New BSNguoiDung(Me.TableName)
+                .mObject = New BSNguoiDung(Me.TableName) With {.DBWork = DBWork}
                 .mObject.SetControlToObject(frm)
                 If Trim(frmCaption) <> "" Then CType(frm, Form).Text = frmCaption
                 .PrepareControls()

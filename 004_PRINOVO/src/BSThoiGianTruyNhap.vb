@@ -17,6 +17,7 @@ Public Class BSThoiGianTruyNhap
         With frm
             If Trim(frmCaption) <> "" Then .Text = frmCaption
             .mObject = Me
+            .Col = New BSColThoiGianTruyNhap With {.Title = Title}
             SetControlToObject(frm)
             .PrepareControls()
             ShowObject()

@@ -82,6 +82,10 @@ Friend Class frmNguoiDung
             MessageBox.Show("Tên trống hoặc mật khẩu nhập lại không khớp!", Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
+        If (mObject.ID = 0 OrElse txtUserName.Text.Trim <> mObject.UserName) AndAlso mObject.CheckUserName(txtUserName.Text.Trim) Then
+            MessageBox.Show("Tên người dùng đã có!", Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         mObject.TakeObject()
         If cboNhom.SelectedItem IsNot Nothing Then mObject.Nhom = cboNhom.SelectedItem
         If Not InputData Then

@@ -32,15 +32,19 @@ Public Class ExchangeRatesTests
                                        cbo.SelectedIndex = cbo.FindStringExact(pair(1))
                                    Next
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "not a date")(f)
+                                   Dialogs.Fill("cmdOk", "txtNgayThang", "2001-05-02", "txtGiaTri", "abc", "txtNguonGoc", "test")(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "2001-05-01", "txtGiaTri", "15000", "txtNguonGoc", "test")(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "2001-05-03", "txtGiaTri", "15100", "txtNguonGoc", "test")(f)
                                    CType(Dialogs.Control(f, "cmdNone"), Button).PerformClick()
                                End Sub)
             Assert.True(col.InputData(Currencies, "Exchange rates"))
-            Assert.Equal({"NgayThang sai"}, d.Messages)
+            Assert.Equal(2, d.Messages.Count)
+            Assert.Equal("NgayThang sai", d.Messages(0))
+            Assert.Contains("abc", d.Messages(1))
         End Using
         Assert.True(shown)
         Assert.Equal({15000.0}, Rates(Function(c) c.LoadByNgayThang(#5/1/2001#, #5/2/2001#)))
+        Assert.Equal(0L, Db.Scalar(Conn, "SELECT count(*) FROM DATA_CHTheoDoiTyGia WHERE NgayThang = @p0", #5/2/2001#))
         Assert.Equal({15000.0, 15100.0}, Rates(Function(c) c.LoadByNgayThang(#5/1/2001#, #5/3/2001#)))
         Assert.Equal({15000.0, 15100.0}, Rates(Function(c) c.LoadAll()))
         Dim lv As New ListView With {.View = View.Details}

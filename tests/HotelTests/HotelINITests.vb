@@ -22,7 +22,7 @@ Public Class HotelINITests
             Assert.Equal("secret", ini.DEF_PassWord)
             Assert.Equal("C:\Reports\", ini.PathReports)
             File.Delete(IniPath)
-            ini.Save()
+            Assert.True(ini.Save())
             Assert.Equal({"DATABASE_NAME=hotel", "DEF_PASSWORD=secret", "DEF_USERNAME=sa", "PATH_REPORTS=C:\Reports",
                           "SERVER_NAME=127.0.0.1,14330"}, File.ReadAllLines(IniPath))
         Finally

@@ -135,6 +135,22 @@ Public Class RightsTests
         End Using
         Dim day As New BSColThoiGianTruyNhap With {.DBWork = Conn}
         day.LoadByLogIn(#1/5/2003#, #1/6/2003#)
-        Assert.Contains(day.Cast(Of BSThoiGianTruyNhap), Function(t) t.UserName.ID = user.ID AndAlso t.LogIn = #1/5/2003 8:00:00 AM#)
+        Dim record = day.Cast(Of BSThoiGianTruyNhap).Single(Function(t) t.UserName.ID = user.ID AndAlso t.LogIn = #1/5/2003 8:00:00 AM#)
+        ' Editing it (as the access-time list does): a bad time is refused and stores nothing, a good one is stored.
+        Dim stayedOpen As Boolean, storedAfterBad As Object = Nothing
+        Using d As New Dialogs(Sub(f)
+                                   CType(Dialogs.Control(f, "cboUserName"), ComboBox).SelectedIndex = -1
+                                   Pick(f, "cboUserName", user.UserName)
+                                   Dialogs.Fill("cmdOk", "txtLogOut", "xyz")(f)
+                                   stayedOpen = f.Visible AndAlso f.DialogResult = DialogResult.None
+                                   storedAfterBad = Db.Scalar(Conn, "SELECT LogOut FROM BS_DATA_ThoiGianTruyNhap WHERE ID = @p0", record.ID)
+                                   Dialogs.Fill("cmdOk", "txtLogOut", "2003-01-05 17:00")(f)
+                               End Sub)
+            Assert.True(record.Show() AndAlso record.Save())
+            Assert.Equal({"LogOut sai"}, d.Messages)
+        End Using
+        Assert.True(stayedOpen)
+        Assert.True(IsDBNull(storedAfterBad))
+        Assert.Equal(#1/5/2003 5:00:00 PM#, Db.Scalar(Conn, "SELECT LogOut FROM BS_DATA_ThoiGianTruyNhap WHERE ID = @p0", record.ID))
     End Sub
 End Class

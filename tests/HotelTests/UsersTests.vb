@@ -87,6 +87,17 @@ Public Class UsersTests
         Assert.Equal("Administrators", byID.Nhom.GroupName)
         Assert.True(byID.CheckUserName(name))
         Assert.False(byID.CheckUserName(Db.Unique("none")))
+        ' The same name again, through Nhập người dùng: refused, the dialog stays open, nothing stored.
+        Dim entered As New BSColNguoiDung With {.DBWork = Conn, .DataIOMethod = BNHDatabeseIOMethod.SQLServer}
+        Using d As New Dialogs(Sub(f)
+                                   Dialogs.Fill("cmdOK", "txtUserName", name, "txtPassword", "p", "txtRetypePass", "p", "txtDescription", "twin")(f)
+                                   CType(Dialogs.Control(f, "cmdNone"), Button).PerformClick()
+                               End Sub)
+            entered.InputData("Người dùng")
+            Assert.Equal({"Tên người dùng đã có!"}, d.Messages)
+        End Using
+        Assert.Equal(0, entered.Count)
+        Assert.Equal(1L, Db.Scalar(Conn, "SELECT count(*) FROM BS_DMUC_NguoiDung WHERE UserName = @p0", name))
     End Sub
 
     <Fact>

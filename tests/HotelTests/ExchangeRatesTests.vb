@@ -21,7 +21,7 @@ Public Class ExchangeRatesTests
     End Function
 
     <Fact>
-    Public Sub RatesEnteredInTheFormAreSavedListedByDateAndABadDateIsRefused()
+    Public Sub RatesEnteredInTheFormAreSavedListedByDateAndABadDateOrRateIsRefused()
         Dim col As New BLColTheoDoiTyGia With {.DBWork = Conn, .DataIOMethod = BLData60.BNHEnumData.BNHDatabeseIOMethod.SQLServer}
         Dim shown As Boolean
         Using d As New Dialogs(Sub(f)

@@ -121,7 +121,7 @@ Public Class RightsTests
     End Sub
 
     <Fact>
-    Public Sub AnAccessTimeIsEnteredInItsFormAndABadTimeIsRefused()
+    Public Sub AnAccessTimeIsEnteredOrEditedInItsFormAndABadTimeIsRefused()
         Dim user = NewUser()
         Dim times As New BSColThoiGianTruyNhap With {.DBWork = Conn}
         Using d As New Dialogs(Sub(f)

@@ -64,7 +64,7 @@ Public Class UsersTests
     End Sub
 
     <Fact>
-    Public Sub AUserAddedInItsDialogKeepsItsGroupAndEncryptedPassword()
+    Public Sub AUserAddedInItsDialogKeepsItsGroupAndEncryptedPasswordAndATakenNameIsRefused()
         Dim name = Db.Unique("desk")
         Dim groups As New BSColNhom With {.DBWork = Conn}
         groups.LoadAll()

@@ -167,7 +167,7 @@ NNN:
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
 
             ' Without IsSaveInput the record only goes into the collection in memory.
-            If mvarIsSaveInput Then mvarObjCurrent.Save()
+            If mvarIsSaveInput AndAlso Not mvarObjCurrent.Save() Then Exit Sub
             'Add them vao dien
             mvarCol.Add(mvarObjCurrent)
             ' The next discount is entered by the same user.

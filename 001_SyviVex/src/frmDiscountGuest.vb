@@ -116,9 +116,9 @@ Friend Class frmDiscountGuest
             mvarObjCurrent.TableName = mvarCol.TableName
             mvarObjCurrent.Title = mvarCol.Title
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
-            ' The entry is added to Col even when it is not saved.
+            ' The entry is added to Col even when it is not to be saved; a failed save keeps it in the form.
             If mvarIsSaveInput Then
-                mvarObjCurrent.Save()
+                If Not mvarObjCurrent.Save() Then Exit Sub
             End If
             mvarCol.Add(mvarObjCurrent)
             mvarObjCurrent = New BLHDiscountGuest(mvarCol.TableName)

@@ -94,8 +94,7 @@ Partial Friend Class frmHotelOptions
             mvarObjCurrent.TableName = mvarCol.TableName
             mvarObjCurrent.Title = mvarCol.Title
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
-            If (mvarIsSaveInput) Then mvarObjCurrent.Save()
-            ' The entry joins the list whether or not it was saved.
+            If mvarIsSaveInput AndAlso Not mvarObjCurrent.Save() Then Exit Sub
             mvarCol.Add(mvarObjCurrent)
             mvarObjCurrent = New BLHotelOptions(mvarCol.TableName)
             mvarObjCurrent.DBWork = mvarCol.DBWork

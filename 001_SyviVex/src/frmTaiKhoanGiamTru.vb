@@ -94,7 +94,7 @@ Friend Class frmTaiKhoanGiamTru
 			mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
             ' Without IsSaveInput, entries are only collected, not saved.
             If mvarIsSaveInput = True Then
-                Call mvarObjCurrent.Save()
+                If Not mvarObjCurrent.Save() Then Exit Sub
             End If
             Call mvarCol.Add(mvarObjCurrent)
             ' The new object is created after Add, so the entry just added is never overwritten.

@@ -417,8 +417,8 @@ Public Class BSHSubFunctions
             colTheoDoiHanhDong.DBWork = SQLOpen
             colTheoDoiHanhDong.DataIOMethod = DataIO
 
-            ' If the load reports failure, no form opens and no message is shown. The caller
-            ' cannot tell this apart from success by the form alone.
+            ' If the load reports failure, no form opens, no message is shown and the result is
+            ' False.
             Dim bOK As Boolean = colTheoDoiHanhDong.LoadByNgayThangVaHanhDong(nActionID, NgayDau, NgayCuoi)
             If bOK Then
                 Dim frmListviewBS As New frmListviewBS()
@@ -437,6 +437,7 @@ Public Class BSHSubFunctions
                     .Show()
                 End With
             End If
+            Return bOK
         Catch ex As Exception
             ShowSpyTracerAction = False
             MessageBox.Show(ex.Message.ToString, "RenleZa Hotel Security", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -464,6 +465,7 @@ Public Class BSHSubFunctions
                     .Show()
                 End With
             End If
+            Return bOK
         Catch ex As Exception
             ShowSpyTracerObjectID = False
             MessageBox.Show(ex.Message.ToString, "RenleZa Hotel Security", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -492,6 +494,7 @@ Public Class BSHSubFunctions
                     .Show()
                 End With
             End If
+            Return bOK
         Catch ex As Exception
             ShowSpyTracerObjectID = False
             MessageBox.Show(ex.Message.ToString, "RenleZa Hotel Security", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -519,6 +522,7 @@ Public Class BSHSubFunctions
                     .Show()
                 End With
             End If
+            Return bOK
         Catch ex As Exception
             ShowSpyTracerAction = False
             MessageBox.Show(ex.Message.ToString, "RenleZa Hotel Security", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -550,6 +554,7 @@ Public Class BSHSubFunctions
                     .Show()
                 End With
             End If
+            Return bOK
         Catch ex As Exception
             ShowSpyTracerAction = False
             MessageBox.Show(ex.Message.ToString, "RenleZa Hotel Security", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -635,7 +640,7 @@ Public Class BSHSubFunctions
     ''' </summary>
     Public Shared Function GetServeDate(ByRef mDateServe As Date, ByRef SQLOpen As SqlClient.SqlConnection) As Boolean
         Try
-            Dim Sqlcm As New SqlClient.SqlCommand
+            Using Sqlcm As New SqlClient.SqlCommand
             With Sqlcm
                 ' The connection must already be open. ExecuteScalar throws on a closed
                 ' connection, which lands in the Catch below and leaves mDateServe unchanged.
@@ -648,6 +653,7 @@ Public Class BSHSubFunctions
                 ' non-date result throws and is reported through the Catch.
                 mDateServe = .ExecuteScalar
             End With
+            End Using
             ' True is set only after the read succeeds. On any exception the function returns
             ' False and mDateServe keeps whatever value the caller passed in.
             GetServeDate = True

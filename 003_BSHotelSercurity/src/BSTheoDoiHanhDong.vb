@@ -138,9 +138,9 @@ Public Class BSTheoDoiHanhDong
         ' number raises an error, which is shown in a message box, and the result is False. Fields
         ' assigned before the failing one keep their new values.
         Try
-            mvarTableID = IIf(txtTableID.Text.Trim() <> "", CInt(txtTableID.Text.Trim()), 0)
-            mvarActionID = IIf(txtActionID.Text.Trim() <> "", CInt(txtActionID.Text.Trim()), 0)
-            mvarObjectID = IIf(txtObjectID.Text.Trim() <> "", CInt(txtObjectID.Text.Trim()), 0)
+            mvarTableID = If(txtTableID.Text.Trim() <> "", CInt(txtTableID.Text.Trim()), 0)
+            mvarActionID = If(txtActionID.Text.Trim() <> "", CInt(txtActionID.Text.Trim()), 0)
+            mvarObjectID = If(txtObjectID.Text.Trim() <> "", CInt(txtObjectID.Text.Trim()), 0)
             TakeObject = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)

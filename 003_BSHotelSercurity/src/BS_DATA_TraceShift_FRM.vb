@@ -121,8 +121,8 @@ TheEnd:
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
 
             ' The collection's settings are copied onto the record before Save so it is written
-            ' with them. The record is added to the collection whether or not it was saved.
-            If mvarIsSaveInput Then mvarObjCurrent.Save()
+            ' with them. A failed save keeps the record in the form, out of the collection.
+            If mvarIsSaveInput AndAlso Not mvarObjCurrent.Save() Then Exit Sub
             mvarCol.Add(mvarObjCurrent)
 
             ' A fresh record with the collection's settings takes its place, and the dialog stays
@@ -233,12 +233,12 @@ TheEnd:
                 ' for. CheckValid has already parsed each non-blank date, so CDate here does not
                 ' fail on those.
                 If txtNgayThang.Text.Trim <> "" Then .NgayThang = CDate(txtNgayThang.Text.Trim) Else .NgayThang = CDate("#1/1/1900#")
-                .UserName = IIf(txtUserName.Text.Trim <> "", CInt(txtUserName.Text.Trim), 0)
+                .UserName = If(txtUserName.Text.Trim <> "", CInt(txtUserName.Text.Trim), 0)
                 .UserNameLogin = txtUserNameLogin.Text.Trim
                 If txtOpenTime.Text.Trim <> "" Then .OpenTime = CDate(txtOpenTime.Text.Trim) Else .OpenTime = CDate("#1/1/1900#")
                 If txtCloseTime.Text.Trim <> "" Then .CloseTime = CDate(txtCloseTime.Text.Trim) Else .CloseTime = CDate("#1/1/1900#")
-                .Status = IIf(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
-                .FlagType = IIf(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
+                .Status = If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
+                .FlagType = If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
                 .CloseBy = txtCloseBy.Text.Trim
                 .GhiChu = txtGhiChu.Text.Trim
             End With

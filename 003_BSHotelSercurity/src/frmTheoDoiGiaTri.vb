@@ -162,8 +162,8 @@ Error0:
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
             ' Save if needed
             If mvarIsSaveInput Then
-                ' The record is added to Col whether or not it was saved here.
-                mvarObjCurrent.Save()
+                ' A failed save keeps the record in the form, out of Col.
+                If Not mvarObjCurrent.Save() Then Exit Sub
             End If
             ' Add to collection
             mvarCol.Add(mvarObjCurrent)

@@ -81,6 +81,7 @@ Friend Class frmTheoDoiHoatDong
                 ' An action entered by hand is dated by the server, as the recorded ones are.
                 BSHSubFunctions.GetServeDate(mvarObjCurrent.NgayThang, mvarCol.DBWork)
                 iRet = mvarObjCurrent.Save
+                If Not iRet Then Exit Sub
             End If
             ' This is added to Col even when IsSaveInput is False, so copied entries appear in the
             ' list without being stored.

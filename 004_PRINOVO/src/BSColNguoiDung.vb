@@ -318,7 +318,7 @@ Public Class BSColNguoiDung
         Get
             Dim mObj As BSNguoiDung
             Try
-                mObj = CType(mCol.Item(nPos), BSNguoiDung)
+                mObj = CType(mCol.GetByIndex(nPos), BSNguoiDung)
             Catch Exp As Exception
                 MessageBox.Show(Exp.Message)
             End Try
@@ -506,7 +506,7 @@ Public Class BSColNguoiDung
             End While
             mRw.Close()
             For Each Obj In mAList
-                GetObject(mObj, Obj)
+                GetObject(mObj, Obj, True)
                 Add(mObj)
                 mObj = Nothing
             Next

@@ -7,11 +7,6 @@ Public Class BSColNhom
         TableName = "BS_DMUC_Nhom"
     End Sub
 
-    ''' <summary>Removes the entry kept under mObj's Count, whatever its type (BSSubFunction.DeleteUsers passes a user).</summary>
-    Public Overloads Sub Remove(ByVal mObj As Object)
-        mCol.Remove(mObj.Count)
-    End Sub
-
     Public Function LoadAll() As Boolean
         Try
             Dim oRows = ReadRows(Procedure("_Load_All"))

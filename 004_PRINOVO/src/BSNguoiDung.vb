@@ -81,12 +81,13 @@ Public Class BSNguoiDung
 
         Try
             If mvarIsLoadedRights Then
-                Exit Function
+                Return True
             Else
                 mvarRights.DBWork = Me.DBWork
                 mvarRights.DataIOMethod = Me.DataIOMethod
                 mvarRights.LoadByParent(mvarID)
                 mvarIsLoadedRights = True
+                LoadRight = True
 
             End If
         Catch ex As Exception
@@ -270,7 +271,7 @@ Public Class BSNguoiDung
                 .mvarUserName = txtUserName.Text.Trim
                 .mvarPassword = txtPassword.Text.Trim
                 .mvarDescription = txtDescription.Text.Trim
-                .mvarCapDo = IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
+                .mvarCapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
             End With
             Return True
         Catch ex As Exception
@@ -585,6 +586,7 @@ Public Class BSNguoiDung
 
             Else
                 Mlvi = Lv
+                oLv = Mlvi.ListView
             End If
 
             With Mlvi
@@ -627,6 +629,7 @@ Public Class BSNguoiDung
                 Mlvi = oLv.Items(nPos)
             Else
                 Mlvi = Lv
+                oLv = Mlvi.ListView
             End If
 
             With Mlvi
@@ -662,7 +665,8 @@ Public Class BSNguoiDung
 
         Try
             Copy = New BSNguoiDung
-            Copy = Me
+            Copy = CType(MemberwiseClone(), BSNguoiDung)
+            Copy.mvarCountMe = mintCount
 
             Copy.ID = 0
 
@@ -795,6 +799,7 @@ Public Class BSNguoiDung
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
+            If Me.DBWork.Database <> strDbName Then Me.DBWork.ChangeDatabase(strDbName)
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -834,10 +839,12 @@ Public Class BSNguoiDung
                 sOldPassword = f.txtOldPassWord.Text.Trim
                 sNewPassword = f.txtNewPassword.Text.Trim
                 mvarPassword = sNewPassword
-                Me.Save()
-
-                MessageBox.Show("Change password successfuly!", "Contoso Guard", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Return True
+                If Me.Save() Then
+                    MessageBox.Show("Change password successfuly!", "Contoso Guard", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ChangePassword = True
+                Else
+                    mvarPassword = f.OLD_PASSWORD
+                End If
             End If
 
         Catch ex As Exception
@@ -847,6 +854,7 @@ Public Class BSNguoiDung
 
         cmd = Nothing
         f.Close()
+        f.Dispose()
         f = Nothing
     End Function
 
@@ -869,10 +877,12 @@ Public Class BSNguoiDung
                 sOldPassword = f.txtOldPassWord.Text.Trim
                 sNewPassword = f.txtNewPassword.Text.Trim
                 mvarPassword = sNewPassword
-                Me.Save()
-
-                MessageBox.Show("Change password successfuly!", "Contoso Guard", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Return True
+                If Me.Save() Then
+                    MessageBox.Show("Change password successfuly!", "Contoso Guard", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ChangePasswordWithoutOldPassword = True
+                Else
+                    mvarPassword = f.OLD_PASSWORD
+                End If
             End If
 
         Catch ex As Exception
@@ -882,6 +892,7 @@ Public Class BSNguoiDung
 
         cmd = Nothing
         f.Close()
+        f.Dispose()
         f = Nothing
     End Function
 

@@ -116,8 +116,7 @@ Public Class BSNhom
                 ShowObject()
                 .ShowDialog()
                 If .DialogResult = DialogResult.OK Then
-                    TakeObject()
-                    Show = True
+                    Show = TakeObject()
                 Else
                     Show = False
                 End If
@@ -190,7 +189,7 @@ Public Class BSNhom
             mvarGroupName = txtGroupName.Text.Trim
             mvarDescription = txtDescription.Text.Trim
             ' A blank box stores level 0; any other text goes through CInt.
-            mvarCapDo = IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
+            mvarCapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -543,7 +542,8 @@ Public Class BSNhom
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BSNhom
         Try
             Copy = New BSNhom
-            Copy = Me
+            Copy = CType(MemberwiseClone(), BSNhom)
+            Copy.mvarCountMe = mintCount
             Copy.ID = 0
             If IsSave Then
                 If IsAccess = False Then
@@ -596,13 +596,14 @@ Public Class BSNhom
             ' Rights are loaded only once per instance. Later calls return at once even if ID has
             ' changed since. If LoadByParent throws, the flag stays False and the next call tries
             ' again.
-            If mvarIsLoadedRights Then Exit Function
+            If mvarIsLoadedRights Then Return True
             ' The rights collection shares this object's connection and IO method, so it must be
             ' set up after those are assigned.
             mvarRights.DBWork = DBWork
             mvarRights.DataIOMethod = DataIOMethod
             mvarRights.LoadByParent(mvarID)
             mvarIsLoadedRights = True
+            LoadRight = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

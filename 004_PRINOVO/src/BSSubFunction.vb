@@ -52,6 +52,7 @@ Public Class BSSubFunction
                     .Show()
                 End With
             End If
+            Return bSucces
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -74,7 +75,7 @@ Public Class BSSubFunction
                 ''Hien thi Form liet ke.
                 .Show()
             End With
-
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -138,9 +139,9 @@ Public Class BSSubFunction
                     If mColEffect IsNot Nothing Then
                         mColEffect.Remove(oObj)
                     End If
-                End If
-                If lvShow IsNot Nothing Then
-                    lvShow.Items.RemoveAt(lvShow.SelectedItems(0).Index)
+                    If lvShow IsNot Nothing Then
+                        lvShow.Items.Remove(lvShow.Items.Cast(Of ListViewItem).First(Function(x) x.Tag Is oObj))
+                    End If
                 End If
                 oObj = Nothing
             Next
@@ -171,9 +172,9 @@ Public Class BSSubFunction
                     If mColEffect IsNot Nothing Then
                         mColEffect.Remove(oObj)
                     End If
-                End If
-                If lvShow IsNot Nothing Then
-                    lvShow.Items.RemoveAt(lvShow.SelectedItems(0).Index)
+                    If lvShow IsNot Nothing Then
+                        lvShow.Items.Remove(lvShow.Items.Cast(Of ListViewItem).First(Function(x) x.Tag Is oObj))
+                    End If
                 End If
                 oObj = Nothing
             Next
@@ -185,7 +186,7 @@ Public Class BSSubFunction
         End Try
     End Function
     Public Shared Function DeleteUsers(ByRef mColDel As BSColNguoiDung, _
-                            Optional ByRef mColEffect As BSColNhom = Nothing, _
+                            Optional ByRef mColEffect As BSColNguoiDung = Nothing, _
                                     Optional ByRef lvShow As ListView = Nothing) As Boolean
         Try
             Dim sMsg As String
@@ -200,9 +201,9 @@ Public Class BSSubFunction
                     If mColEffect IsNot Nothing Then
                         mColEffect.Remove(oObj)
                     End If
-                End If
-                If lvShow IsNot Nothing Then
-                    lvShow.Items.RemoveAt(lvShow.SelectedItems(0).Index)
+                    If lvShow IsNot Nothing Then
+                        lvShow.Items.Remove(lvShow.Items.Cast(Of ListViewItem).First(Function(x) x.Tag Is oObj))
+                    End If
                 End If
                 oObj = Nothing
             Next

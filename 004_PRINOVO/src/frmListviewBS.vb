@@ -203,12 +203,13 @@ Public Class frmListviewBS
                             ' Save, so it uses the same data access as the rest of the collection.
                             oNd.DBWork = Me.mColNguoiDung.DBWork
                             oNd.DataIOMethod = Me.mColNguoiDung.DataIOMethod
-                            ' Only when the dialog returns True is the user saved, added to the
-                            ' collection and appended to the list.
+                            ' Only when the dialog returns True is the user saved, and only when Save
+                            ' returns True is it added to the collection and appended to the list.
                             If oNd.Show(Me.mColNhom, Me.mColRights, "Người dùng") Then
-                                oNd.Save()
-                                Me.mColNguoiDung.Add(oNd)
-                                oNd.ShowToListView(Me.lvListview)
+                                If oNd.Save() Then
+                                    Me.mColNguoiDung.Add(oNd)
+                                    oNd.ShowToListView(Me.lvListview)
+                                End If
                             End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
                             For Each oQuyen As BLMaTenParent In BSSubFunction.CreateInputMaTenParent(Me.mColRights.DBWork, Me.mvarTypeClass, Nothing, Me.mColRights)
@@ -228,9 +229,10 @@ Public Class frmListviewBS
                             oNhom.DBWork = Me.mColNhom.DBWork
                             oNhom.DataIOMethod = Me.mColNhom.DataIOMethod
                             If oNhom.Show("") Then
-                                oNhom.Save()
-                                Me.mColNhom.Add(oNhom)
-                                oNhom.ShowToListView(Me.lvListview)
+                                If oNhom.Save() Then
+                                    Me.mColNhom.Add(oNhom)
+                                    oNhom.ShowToListView(Me.lvListview)
+                                End If
                             End If
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNguoiDung
                         Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNhom

@@ -96,7 +96,7 @@ Friend Class frmNguoiDung
         mObject.DataIOMethod = Col.DataIOMethod
         mObject.TableName = Col.TableName
         mObject.Title = Col.Title
-        If IsSaveInput Then mObject.Save()
+        If IsSaveInput AndAlso Not mObject.Save() Then Exit Sub
         Col.Add(mObject)
         If mObject.AddToSQLServer Then mObject.AddUserTOSQLServer()
         mObject = New BSNguoiDung(Col.TableName)

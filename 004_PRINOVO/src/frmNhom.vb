@@ -72,7 +72,7 @@ Friend Class frmNhom
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
 			' The collection gets the object even when IsSaveInput is False.
 			If mvarIsSaveInput = True Then
-				mvarObjCurrent.Save()
+				If Not mvarObjCurrent.Save() Then Exit Sub
 			End If
 			mvarCol.Add(mvarObjCurrent)
 			If (mvarObjCurrent.AddToSQLServer = True) Then

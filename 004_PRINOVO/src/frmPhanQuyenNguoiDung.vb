@@ -125,7 +125,7 @@ Public Class frmPhanQuyenNguoiDung
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
 
             If mvarIsSaveInput Then
-                Call mvarObjCurrent.Save()
+                If Not mvarObjCurrent.Save() Then Exit Sub
             End If
 
             Call mvarCol.Add(mvarObjCurrent)

@@ -48,7 +48,7 @@ Partial Class frmThoiGianTruyNhap
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(369, 147)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -56,7 +56,7 @@ Partial Class frmThoiGianTruyNhap
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(285, 147)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -65,7 +65,7 @@ Partial Class frmThoiGianTruyNhap
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(453, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Dõng"
@@ -132,7 +132,7 @@ Partial Class frmThoiGianTruyNhap
         'lblCacHanhDong
         '
         Me.lblCacHanhDong.AutoSize = True
-        Me.lblCacHanhDong.Location = New System.Drawing.Point(37, 10)
+        Me.lblCacHanhDong.Location = New System.Drawing.Point(290, 10)
         Me.lblCacHanhDong.Name = "lblCacHanhDong"
         Me.lblCacHanhDong.Size = New System.Drawing.Size(87, 19)
         Me.lblCacHanhDong.Text = "CacHanhDong"
@@ -141,7 +141,7 @@ Partial Class frmThoiGianTruyNhap
         '
         Me.lvCacHanhDong.FullRowSelect = True
         Me.lvCacHanhDong.GridLines = True
-        Me.lvCacHanhDong.Location = New System.Drawing.Point(147, 40)
+        Me.lvCacHanhDong.Location = New System.Drawing.Point(290, 40)
         Me.lvCacHanhDong.Name = " lvCacHanhDong"
         Me.lvCacHanhDong.Size = New System.Drawing.Size(50, 50)
         Me.lvCacHanhDong.TabIndex = 5

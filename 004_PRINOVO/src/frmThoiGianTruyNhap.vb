@@ -81,7 +81,7 @@ ERROR_HANDLER:
             mvarObjCurrent.ReportFileName = mvarCol.ReportFileName
 
             ' Without IsSaveInput the entry only goes into the in-memory collection.
-            If mvarIsSaveInput Then mvarObjCurrent.Save()
+            If mvarIsSaveInput AndAlso Not mvarObjCurrent.Save() Then Exit Sub
             ' A fresh object replaces this one below, so the form no longer writes into the record
             ' just added.
             mvarCol.Add(mvarObjCurrent)
@@ -123,7 +123,7 @@ ERROR_HANDLER:
             ' View data mode
             cmdNone.Enabled = False : cmdNone.Visible = False
             ' With cmdNone hidden, OK and Cancel each move one slot right into the freed places:
-            ' OK from 373 to 452, Cancel from 452 to 510.
+            ' OK from 285 to 369, Cancel from 369 to 453.
             cmdOk.Location = cmdCancel.Location
             cmdCancel.Location = cmdNone.Location
         End If

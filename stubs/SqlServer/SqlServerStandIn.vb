@@ -2,7 +2,8 @@
 ' System.Data.SqlClient connects to, and that hands every call on to PostgreSQL through Npgsql.
 ' A stored-procedure call runs the PostgreSQL function of the same name, with the parameters passed
 ' by name (without the @); a text batch runs as it is, with its @parameters bound; `EXEC name @a, ...`
-' calls the function name; `USE ...` does nothing. Usage: SqlServerStandIn <port> [pg host] [pg port]
+' calls the function name; `USE name` only reports the database change (PostgreSQL stays on the
+' login's database). Usage: SqlServerStandIn <port> [pg host] [pg port]
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -221,7 +222,9 @@ Class TdsSession
         Dim finalToken As Byte = If(isRpc, &HFE, &HFD)
         Dim inner As Byte = If(isRpc, &HFF, &HFD)
         Dim m = Regex.Match(sql, "^\s*EXEC(?:UTE)?\s+([\w.\[\]]+)\s*(.*?)\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-        If Regex.IsMatch(sql, "^\s*USE\s", RegexOptions.IgnoreCase) Then
+        Dim use = Regex.Match(sql, "^\s*USE\s+\[?(.*?)\]?\s*;?\s*$", RegexOptions.IgnoreCase)
+        If use.Success Then
+            w.EnvChange(1, use.Groups(1).Value.Replace("]]", "]"), "")
             w.Done(finalToken, 0, 0)
             Return
         ElseIf m.Success Then

@@ -53,10 +53,8 @@ Public Class BLColTheoDoiTyGia
     End Property
 	Public Sub Add(ByRef mObj As BLTheoDoiTyGia)
 		Try
-			' The key is the current count, so with three items the new key is 3. If a key has
-			' been removed, Count can equal a key still in use (keys 0,1,2, remove 1, next key 2),
-			' and the add fails with a message box.
-			mCol.Add(mCol.Count, mObj)
+			' The key is one past the last key (0 for the first), so it is free after a removal too.
+			mCol.Add(If(mCol.Count = 0, 0, mCol.GetKey(mCol.Count - 1) + 1), mObj)
 		Catch ex As Exception
 			MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
@@ -93,9 +91,9 @@ Public Class BLColTheoDoiTyGia
             mObj.ReportFileName = Me.ReportFileName
         End If
             ' The procedure must return columns in this order: ID, date, first currency ID, second
-            ' currency ID, rate, source. Null values become 0, or "" for the source.
+            ' currency ID, rate, source. Null values become 0, the empty date, or "" for the source.
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
-            mObj.NgayThang = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
+            mObj.NgayThang = IIf(Not IsDBNull(mRow(1)), mRow(1), Nothing)
             mObj.Currency1.ID = IIf(Not IsDBNull(mRow(2)), mRow(2), 0)
             mObj.Currency2.ID = IIf(Not IsDBNull(mRow(3)), mRow(3), 0)
             mObj.GiaTri = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
@@ -132,7 +130,7 @@ Public Class BLColTheoDoiTyGia
             mObj.ReportFileName = Me.ReportFileName
         End If
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
-            mObj.NgayThang = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
+            mObj.NgayThang = IIf(Not IsDBNull(mRow(1)), mRow(1), Nothing)
             mObj.Currency1.ID = IIf(Not IsDBNull(mRow(2)), mRow(2), 0)
             mObj.Currency2.ID = IIf(Not IsDBNull(mRow(3)), mRow(3), 0)
             mObj.GiaTri = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
@@ -192,6 +190,7 @@ Public Class BLColTheoDoiTyGia
         Next mRow
         Return True
         Catch ex As Exception
+            If mRead IsNot Nothing Then mRead.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -516,9 +515,9 @@ Public Class BLColTheoDoiTyGia
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim mObj As BLTheoDoiTyGia
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
-                Me.Remove(mObj)
+                mCol.RemoveAt(mCol.IndexOfValue(mObj))
             Next mObj
             Return True
         Catch ex As Exception

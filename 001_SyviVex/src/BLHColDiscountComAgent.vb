@@ -696,6 +696,7 @@ Public Class BLHColDiscountComAgent
             mDiscountComAgent.ShowToListView(Lv)
             mDiscountComAgent = Nothing
         Next
+        mReturn = True
         Return mReturn
     End Function
     Public Overridable Overloads Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
@@ -743,7 +744,7 @@ Public Class BLHColDiscountComAgent
         Dim mReturn As Boolean
         Dim mDiscountComAgent As BLHDiscountComAgent
         Try
-            For Each mDiscountComAgent In Me
+            For Each mDiscountComAgent In New ArrayList(mCol.Values)
                 mDiscountComAgent.Delete(IsAccess)
                 Remove(mDiscountComAgent)
             Next

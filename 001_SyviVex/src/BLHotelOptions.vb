@@ -578,7 +578,7 @@ Public Class BLHotelOptions
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BLHotelOptions
         Try
             Copy = New BLHotelOptions
-            Copy = Me
+            Copy = CType(MemberwiseClone(), BLHotelOptions)
             Copy.ID = 0
             ' IsSave chooses whether the result is written, and IsAccess chooses SQL Server or
             ' Access.

@@ -341,14 +341,14 @@ NNN:
             ' 1/1/1900 is the "no date" value that TakeObject stores for an empty box. Such a
             ' record is shown as today's date instead.
             Me.txtNgayThang.Text = IIf(mvarObjCurrent.NgayThang <> #1/1/1900#, mvarObjCurrent.NgayThang, Date.Today)
-            ' The custom format "######" drops the fraction and prints nothing for zero, e.g. 12.4
-            ' shows as "12" and 0 would show as "". That is why zero takes the 0 branch, and why a
-            ' fractional rate is saved back as a whole number after a round trip.
-            Me.txtDiscountFB.Text = IIf(mvarObjCurrent.DiscountFB <> 0, mvarObjCurrent.DiscountFB.ToString("######"), 0)
-            Me.txtDiscountRoom.Text = IIf(mvarObjCurrent.DiscountRoom <> 0, mvarObjCurrent.DiscountRoom.ToString("######"), 0)
-            Me.txtDiscountMiniBar.Text = IIf(mvarObjCurrent.DiscountMiniBar <> 0, mvarObjCurrent.DiscountMiniBar.ToString("######"), 0)
-            Me.txtDiscountLaundry.Text = IIf(mvarObjCurrent.DiscountLaundry <> 0, mvarObjCurrent.DiscountLaundry.ToString("######"), 0)
-            Me.txtDiscountOtherSerices.Text = IIf(mvarObjCurrent.DiscountOtherSerices <> 0, mvarObjCurrent.DiscountOtherSerices.ToString("######"), 0)
+            ' The rates show in full, so a fractional rate is saved back unchanged. The custom format
+            ' "######" of the whole numbers below prints nothing for zero, which is why zero takes
+            ' the 0 branch.
+            Me.txtDiscountFB.Text = IIf(mvarObjCurrent.DiscountFB <> 0, mvarObjCurrent.DiscountFB.ToString(), 0)
+            Me.txtDiscountRoom.Text = IIf(mvarObjCurrent.DiscountRoom <> 0, mvarObjCurrent.DiscountRoom.ToString(), 0)
+            Me.txtDiscountMiniBar.Text = IIf(mvarObjCurrent.DiscountMiniBar <> 0, mvarObjCurrent.DiscountMiniBar.ToString(), 0)
+            Me.txtDiscountLaundry.Text = IIf(mvarObjCurrent.DiscountLaundry <> 0, mvarObjCurrent.DiscountLaundry.ToString(), 0)
+            Me.txtDiscountOtherSerices.Text = IIf(mvarObjCurrent.DiscountOtherSerices <> 0, mvarObjCurrent.DiscountOtherSerices.ToString(), 0)
             Me.cboNguoiDung.SelectedIndex = Me.cboNguoiDung.FindStringExact(mvarObjCurrent.NguoiDung.UserName)
             Me.txtCapDo.Text = IIf(mvarObjCurrent.CapDo <> 0, mvarObjCurrent.CapDo.ToString("######"), 0)
             Me.txtDayFrom.Text = IIf(mvarObjCurrent.DayFrom <> 0, mvarObjCurrent.DayFrom.ToString("######"), 0)

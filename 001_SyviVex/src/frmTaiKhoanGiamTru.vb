@@ -129,7 +129,7 @@ Friend Class frmTaiKhoanGiamTru
     End Sub
 
     ''' <summary>
-    ''' OK starts disabled and is enabled only by a change in cboNguoiDung.
+    ''' OK starts disabled and is enabled by a change in cboNguoiDung or in a text box.
     ''' </summary>
     Private Sub frmTaiKhoanGiamTru_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.cmdOk.NotifyDefault(True)

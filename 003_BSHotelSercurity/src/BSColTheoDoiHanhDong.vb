@@ -47,12 +47,9 @@ Public Class BSColTheoDoiHanhDong
         '-----------------------------
         'create a new object
         Try
-            ' The key is the current Count, so objects added only through this overload get
-            ' the keys 0, 1, 2, and so on, and they enumerate in the order they were added.
-            ' After a removal the keys no longer match: with keys 0, 1, 2 and key 0 removed,
-            ' Count is 2, so the next Add uses key 2 again. SortedList rejects the duplicate,
-            ' the message is shown and the object is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is the object's creation number (its Count), so objects added through this
+            ' overload enumerate in the order they were made, and a removal frees no key.
+            mCol.Add(mObj.Count, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -628,9 +625,9 @@ Public Class BSColTheoDoiHanhDong
     End Function
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each mObj As BSTheoDoiHanhDong In Me
+            For Each mObj As BSTheoDoiHanhDong In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
-                Me.Remove(mObj)
+                mCol.RemoveAt(mCol.IndexOfValue(mObj))
             Next
             Return True
         Catch ex As Exception

@@ -151,10 +151,10 @@ Public Class BSTheoDoiHanhDong
     Public Overrides Function Load() As Boolean
         ' Loads one entry by ID from SQL Server through "<TableName>_Load", then loads its user.
         Dim sqlCmd As New SqlCommand()
+        Dim nRecord As SqlDataReader
         Try
             Dim RecordProc As String
             RecordProc = TableName & "_Load"
-            Dim nRecord As SqlDataReader
             sqlCmd.CommandText = RecordProc
             sqlCmd.Connection = DBWork
             sqlCmd.Parameters.Add("@mvarID", mvarID)
@@ -163,14 +163,14 @@ Public Class BSTheoDoiHanhDong
             If nRecord.Read() Then
                 ' The "_Load" procedure must return its columns in this order: 0 entry ID, 1 user
                 ' ID, 2 table code, 3 action code, 4 object ID, 5 date. A NULL in columns 0 to 4
-                ' becomes 0. When no row matches, the fields keep their values, the parent is
+                ' becomes 0, in column 5 the empty date. When no row matches, the fields keep their values, the parent is
                 ' still loaded and Load returns True.
                 mvarID = IIf(nRecord.IsDBNull(0), 0, nRecord.GetValue(0))
                 mvarParent.ID = IIf(nRecord.IsDBNull(1), 0, nRecord.GetValue(1))
                 mvarTableID = IIf(nRecord.IsDBNull(2), 0, nRecord.GetValue(2))
                 mvarActionID = IIf(nRecord.IsDBNull(3), 0, nRecord.GetValue(3))
                 mvarObjectID = IIf(nRecord.IsDBNull(4), 0, nRecord.GetValue(4))
-                mvarNgayThang = IIf(nRecord.IsDBNull(5), 0, nRecord.GetValue(5))
+                mvarNgayThang = IIf(nRecord.IsDBNull(5), Nothing, nRecord.GetValue(5))
             End If
             ' The reader must be closed before the parent loads. The parent is given this same
             ' connection, and a SqlConnection carries one open reader at a time unless multiple
@@ -184,6 +184,7 @@ Public Class BSTheoDoiHanhDong
             sqlCmd = Nothing
             Load = True
         Catch ex As Exception
+            If nRecord IsNot Nothing Then nRecord.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -209,7 +210,7 @@ Public Class BSTheoDoiHanhDong
                 mvarTableID = IIf(nRecord.IsDBNull(2), 0, nRecord.GetValue(2))
                 mvarActionID = IIf(nRecord.IsDBNull(3), 0, nRecord.GetValue(3))
                 mvarObjectID = IIf(nRecord.IsDBNull(4), 0, nRecord.GetValue(4))
-                mvarNgayThang = IIf(nRecord.IsDBNull(5), 0, nRecord.GetValue(5))
+                mvarNgayThang = IIf(nRecord.IsDBNull(5), Nothing, nRecord.GetValue(5))
             End If
             ' Closed before the parent reads through the same ACCWork connection.
             nRecord.Close()
@@ -381,6 +382,7 @@ Public Class BSTheoDoiHanhDong
                 Next
             Else
                 LvItem = CType(Lv, ListViewItem)
+                LvMe = LvItem.ListView
             End If
             With LvItem
                 ' Tag points back to this object, so a selected row can be mapped to its entry.
@@ -434,6 +436,7 @@ Public Class BSTheoDoiHanhDong
                 LvItem = LvMe.Items(nPos)
             Else
                 LvItem = CType(Lv, ListViewItem)
+                LvMe = LvItem.ListView
             End If
             With LvItem
                 .Tag = Me
@@ -476,7 +479,8 @@ Public Class BSTheoDoiHanhDong
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BSTheoDoiHanhDong
         Try
             Copy = New BSTheoDoiHanhDong
-            Copy = Me
+            Copy = CType(MemberwiseClone(), BSTheoDoiHanhDong)
+            Copy.mvarCountMe = mintCount
             ' ID 0 makes the Save below take the insert path.
             Copy.ID = 0
             ' When saved, the entry goes through SQL Server unless IsAccess is True.

@@ -19,6 +19,7 @@ Partial Class BS_DATA_TraceShift_FRM
     Public WithEvents cmdOk As System.Windows.Forms.Button
     Public WithEvents cmdNone As System.Windows.Forms.Button
     Public WithEvents cmdPrint As System.Windows.Forms.Button
+    Public WithEvents cmdHelp As System.Windows.Forms.Button
     Friend WithEvents lblID As System.Windows.Forms.Label
     Public WithEvents txtID As System.Windows.Forms.TextBox
     Friend WithEvents lblParent As System.Windows.Forms.Label
@@ -49,6 +50,7 @@ Partial Class BS_DATA_TraceShift_FRM
         Me.cmdOk = New System.Windows.Forms.Button()
         Me.cmdNone = New System.Windows.Forms.Button()
         Me.cmdPrint = New System.Windows.Forms.Button()
+        Me.cmdHelp = New System.Windows.Forms.Button()
         Me.lblID = New System.Windows.Forms.Label()
         Me.txtID = New System.Windows.Forms.TextBox()
         Me.lblParent = New System.Windows.Forms.Label()
@@ -78,7 +80,7 @@ Partial Class BS_DATA_TraceShift_FRM
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(369, 147)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -86,7 +88,7 @@ Partial Class BS_DATA_TraceShift_FRM
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(285, 147)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -95,7 +97,7 @@ Partial Class BS_DATA_TraceShift_FRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(453, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -110,11 +112,11 @@ Partial Class BS_DATA_TraceShift_FRM
         '
         'cmdHelp
         '
-        Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(200, 147)
-        Me.cmdPrint.Name = "cmdHelp"
-        Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
-        Me.cmdPrint.Text = "&Help"
+        Me.cmdHelp.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.cmdHelp.Location = New System.Drawing.Point(200, 147)
+        Me.cmdHelp.Name = "cmdHelp"
+        Me.cmdHelp.Size = New System.Drawing.Size(80, 25)
+        Me.cmdHelp.Text = "&Help"
         '
         'lblID
         '
@@ -360,6 +362,7 @@ Partial Class BS_DATA_TraceShift_FRM
         Me.Controls.Add(Me.cmdOk)
         Me.Controls.Add(Me.cmdNone)
         Me.Controls.Add(Me.cmdPrint)
+        Me.Controls.Add(Me.cmdHelp)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

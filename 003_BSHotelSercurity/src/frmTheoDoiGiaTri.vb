@@ -205,8 +205,8 @@ Error0:
         Else
             cmdNone.Enabled = False
             cmdNone.Visible = False
-            ' With cmdNone hidden, the buttons shift right: OK moves from x=373 to 452 and Cancel
-            ' from 452 to 510.
+            ' With cmdNone hidden, the buttons shift right: OK moves from x=285 to 369 and Cancel
+            ' from 369 to 453.
             cmdOk.Location = cmdCancel.Location
             cmdCancel.Location = cmdNone.Location
         End If

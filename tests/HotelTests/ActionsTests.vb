@@ -54,10 +54,22 @@ Public Class ActionsTests
     Public Sub TheActionListShowsUserActionTableAndObject()
         Dim objectID = New Random().Next(100000, 999999)
         Record(BSActionEnum.UpdateTTMayIn, objectID)
-        BSHSubFunctions.ShowSpyTracerObjectID(objectID, Conn, BNHDatabeseIOMethod.SQLServer)
+        Assert.True(BSHSubFunctions.ShowSpyTracerObjectID(objectID, Conn, BNHDatabeseIOMethod.SQLServer))
         Dim list = Application.OpenForms.OfType(Of frmListviewBS).Last()
         Dim row = CType(Dialogs.Control(list, "lvListview"), ListView).Items(0)
         Assert.Equal({"admin", "Change System Options", "DMUC_CHTuyChon", CStr(objectID)}, row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(4).Select(Function(c) c.Text))
+        ' The row is redrawn from its item, alone and at its position.
+        Dim action = CType(row.Tag, BSTheoDoiHanhDong), item As Object = row
+        action.ObjectID += 1
+        Using New Dialogs()
+            Assert.True(action.ShowToListView(item))
+        End Using
+        Assert.Equal(CStr(objectID + 1), row.SubItems(3).Text)
+        action.ObjectID += 1
+        Using New Dialogs()
+            Assert.True(action.ShowToListView(item, 0))
+        End Using
+        Assert.Equal(CStr(objectID + 2), row.SubItems(3).Text)
         list.Close()
     End Sub
 
@@ -72,18 +84,39 @@ Public Class ActionsTests
             Assert.True(col.InputData("Actions"))
             Assert.Empty(d.Messages)
         End Using
+        ' A failed save keeps the action out of the list.
+        Dim unsaved As New BSColTheoDoiHanhDong With {.DBWork = New SqlClient.SqlConnection}
+        Using New Dialogs(Sub(f)
+                              Dialogs.Fill("cmdOK", "txtTableID", "49", "txtActionID", "73", "txtObjectID", "1")(f)
+                              CType(Dialogs.Control(f, "cmdNone"), Button).PerformClick()
+                          End Sub)
+            unsaved.InputData("Actions")
+        End Using
+        Assert.Equal(0, unsaved.Count)
         Dim stored = Loaded(Function(c) c.LoadByObjectID(objectID))
         Assert.Single(stored)
         Dim action As New BSTheoDoiHanhDong With {.DBWork = Conn, .ID = stored(0)}
         action.Load()
         Dim shown As String = Nothing
-        Using New Dialogs(Sub(f)
+        Using d As New Dialogs(Sub(f)
                               shown = CType(Dialogs.Control(f, "txtObjectID"), TextBox).Text
-                              Dialogs.Fill("cmdOK", "txtActionID", "5")(f)
+                              Dialogs.Fill("cmdOK", "txtActionID", "5", "txtTableID", "")(f)
                           End Sub)
             Assert.True(action.Show())
+            Assert.Empty(d.Messages)
         End Using
         Assert.Equal(objectID.ToString("###,###"), shown)
         Assert.Equal("Cancellation", action.ActionShow)
+        Assert.Equal(0, action.TableID)
+        ' A copy is a new entry; the original keeps its ID.
+        Dim twin = action.Copy()
+        Assert.Equal({0, stored(0)}, {twin.ID, action.ID})
+        ' An entry without a date is read, and the connection stays usable.
+        Dim undated As New BSTheoDoiHanhDong With {.DBWork = Conn, .ID = CInt(Db.Scalar(Conn, "INSERT INTO BS_DATA_TheoDoiHoatDong (Parent, TableID, ActionID, ObjectID) VALUES (1, 49, 73, @p0) RETURNING ID", objectID))}
+        Using New Dialogs()
+            Assert.True(undated.Load())
+        End Using
+        Assert.Equal(Nothing, undated.NgayThang)
+        Assert.Equal(1L, Db.Scalar(Conn, "SELECT count(*) FROM BS_DATA_TheoDoiHoatDong WHERE ID = @p0", undated.ID))
     End Sub
 End Class

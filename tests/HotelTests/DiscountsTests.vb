@@ -53,6 +53,18 @@ Public Class DiscountsTests
         Assert.Equal({"Saigontourist 1-3", "Vietravel 4-7"}, col.Cast(Of BLHDiscountComAgent).Select(Function(x) x.ToString))
         Assert.Equal({10.0, 15.0}, col.Cast(Of BLHDiscountComAgent).Select(Function(x) x.DiscountRoom))
         Assert.All(col.Cast(Of BLHDiscountComAgent), Sub(x) Assert.Equal("admin", x.NguoiDung.UserName))
+        ' A stored discount shown in the form (Show) and taken back keeps its fraction.
+        Dim stored = Saved("Vietravel", #8/1/2008#, 12.5, 50, 60)
+        Using New Dialogs(Sub(f)
+                              Pick(f, "Vietravel")
+                              Dialogs.Fill("cmdShow", "txtDayFrom", "55", "txtDayTo", "56")(f)
+                              Dialogs.Fill("cmdOk", "txtGhiChu", "kept")(f)
+                              CType(Dialogs.Control(f, "cmdNone"), Button).PerformClick()
+                          End Sub)
+            NewCol().InputData(Customers, "Discounts", True, New BSNguoiDung With {.DBWork = Conn, .ID = 1})
+        End Using
+        Assert.Equal({12.5, 1.0}, {CDbl(Db.Scalar(Conn, "SELECT DiscountRoom FROM DATA_CHDiscountComAgent WHERE ID = @p0", stored.ID)),
+                                  CDbl(Db.Scalar(Conn, "SELECT count(*) FROM DATA_CHDiscountComAgent WHERE GhiChu = 'kept'"))})
     End Sub
 
     <Fact>
@@ -90,6 +102,13 @@ Public Class DiscountsTests
         Assert.True(col.ShowToXceedGrid(grid, True))
         Assert.Equal({"<Add New...>", "FPT Software", "FPT Software"}, grid.DataRows.Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.Same(col(1), grid.DataRows(2).Tag)
+        ' The flag overload goes through every discount (no Access here, so none is deleted).
+        Dim flagged = NewCol()
+        flagged.LoadByParent(parent)
+        Using New Dialogs()
+            Assert.True(flagged.Delete(False))
+        End Using
+        Assert.Equal(0, flagged.Count)
         Assert.True(col.Delete())
         Dim after = NewCol()
         after.LoadByParent(parent)

@@ -63,4 +63,24 @@ Public Class ExchangeRatesTests
         Assert.True(BHMSubFunctions.GetLastesExchangeRate(latest, Conn, Currency("JPY").ID, Currency("EUR").ID))
         Assert.Equal(2.0, latest)
     End Sub
+
+    <Fact>
+    Public Sub TheListTakesARateAfterARemovalAndTheFlagDeleteGoesThroughEveryRate()
+        Dim col As New BLColTheoDoiTyGia
+        Using d As New Dialogs()
+            col.Add(New BLTheoDoiTyGia)
+            col.Add(New BLTheoDoiTyGia)
+            col.Remove(CObj(0))
+            col.Add(New BLTheoDoiTyGia)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(2, col.Count)
+        Dim byID As New BLColTheoDoiTyGia
+        byID.Add(New BLTheoDoiTyGia With {.ID = 7}, True)
+        byID.Add(New BLTheoDoiTyGia With {.ID = 8}, True)
+        Using New Dialogs()
+            Assert.True(byID.Delete(False))
+        End Using
+        Assert.Equal(0, byID.Count)
+    End Sub
 End Class

@@ -48,6 +48,8 @@ Public Class OptionsTests
         Assert.True(opt.Save(Admin))
         Assert.Equal(id, opt.ID)
         Assert.Equal("2", Db.Scalar(Conn, "SELECT GiaTri FROM DMUC_CHTuyChon WHERE Ma = @p0", code))
+        Dim twin = opt.Copy()
+        Assert.Equal({BHMSystemConstDefine.SystemOptions.TuyChonVoId, id}, {twin.ID, opt.ID})
     End Sub
 
     <Fact>

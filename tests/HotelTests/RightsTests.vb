@@ -124,7 +124,9 @@ Public Class RightsTests
     Public Sub AnAccessTimeIsEnteredOrEditedInItsFormAndABadTimeIsRefused()
         Dim user = NewUser()
         Dim times As New BSColThoiGianTruyNhap With {.DBWork = Conn}
+        Dim overlaps As List(Of String) = Nothing
         Using d As New Dialogs(Sub(f)
+                                   overlaps = Dialogs.Overlaps(f)
                                    Pick(f, "cboUserName", user.UserName)
                                    Dialogs.Fill("cmdOk", "txtLogIn", "not a date")(f)
                                    Dialogs.Fill("cmdOk", "txtLogIn", "2003-01-05 08:00", "txtLogOut", "")(f)
@@ -133,6 +135,7 @@ Public Class RightsTests
             Assert.True(times.InputData())
             Assert.Equal({"LogIn sai"}, d.Messages)
         End Using
+        Assert.Empty(overlaps)
         Dim day As New BSColThoiGianTruyNhap With {.DBWork = Conn}
         day.LoadByLogIn(#1/5/2003#, #1/6/2003#)
         Dim record = day.Cast(Of BSThoiGianTruyNhap).Single(Function(t) t.UserName.ID = user.ID AndAlso t.LogIn = #1/5/2003 8:00:00 AM#)

@@ -74,6 +74,19 @@ Friend Class Dialogs
         Return If(prop IsNot Nothing, prop.GetValue(f), f.Controls.Find(name, True).FirstOrDefault())
     End Function
 
+    ''' <summary>The visible controls of a dialog that overlap another or reach past its client area.</summary>
+    Shared Function Overlaps(f As Form) As List(Of String)
+        Dim shown = f.Controls.Cast(Of Control).Where(Function(c) c.Visible).ToList()
+        Dim found As New List(Of String)
+        For i = 0 To shown.Count - 1
+            If Not f.ClientRectangle.Contains(shown(i).Bounds) Then found.Add(shown(i).Name)
+            For j = i + 1 To shown.Count - 1
+                If shown(i).Bounds.IntersectsWith(shown(j).Bounds) Then found.Add(shown(i).Name & "/" & shown(j).Name)
+            Next
+        Next
+        Return found
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Clock.Dispose()
     End Sub

@@ -15,7 +15,9 @@ Public Class TracesTests
     <Fact>
     Public Sub ValueChangesAreEnteredReviewedAndABadDateIsRefused()
         Dim col As New BSColTheoDoiGiaTri With {.DBWork = Conn, .NguoiDung = New BSNguoiDung With {.ID = 1}}
+        Dim overlaps As List(Of String) = Nothing
         Using d As New Dialogs(Sub(f)
+                                   overlaps = Dialogs.Overlaps(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "not a date")(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "2026-03-04 10:00", "txtOldValue", "100", "txtNewValue", "120.5", "txtFlagType", "2", "txtStatus", "1")(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "", "txtOldValue", "7")(f)
@@ -24,6 +26,7 @@ Public Class TracesTests
             Assert.True(col.InputData("Value trace"))
             Assert.Equal({"NgayThang sai"}, d.Messages)
         End Using
+        Assert.Empty(overlaps)
         Dim blank As New BSTheoDoiGiaTri With {.DBWork = Conn, .ID = LastID("BS_DATA_TheoDoiGiaTri")}
         blank.Load()
         Assert.Equal(#1/1/1900#, blank.NgayThang)
@@ -45,7 +48,10 @@ Public Class TracesTests
     <Fact>
     Public Sub AShiftIsOpenedThenClosedAndABadTimeIsRefused()
         Dim col As New BS_DATA_TraceShift_COLL With {.DBWork = Conn}
+        Dim overlaps As List(Of String) = Nothing, print As String = Nothing
         Using d As New Dialogs(Sub(f)
+                                   overlaps = Dialogs.Overlaps(f)
+                                   print = CType(Dialogs.Control(f, "cmdPrint"), Button).Text
                                    Dialogs.Fill("cmdOk", "txtShiftCode", "CA1", "txtOpenTime", "bad")(f)
                                    Dialogs.Fill("cmdOk", "txtNgayThang", "2026-03-04", "txtUserName", "1", "txtUserNameLogin", "admin",
                                                 "txtOpenTime", "2026-03-04 06:00", "txtCloseTime", "", "txtStatus", "0", "txtGhiChu", "morning")(f)
@@ -54,6 +60,8 @@ Public Class TracesTests
             Assert.True(col.InputData("Shift trace"))
             Assert.Equal({"Invalid  OpenTime!"}, d.Messages)
         End Using
+        Assert.Empty(overlaps)
+        Assert.Equal("&Print", print)
         Dim shift As New BS_DATA_TraceShift With {.DBWork = Conn, .ID = LastID("BS_DATA_TraceShift")}
         shift.Load()
         Assert.Equal({"CA1", "admin", "morning"}, {shift.ShiftCode, shift.UserNameLogin, shift.GhiChu})

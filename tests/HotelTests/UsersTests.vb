@@ -87,6 +87,23 @@ Public Class UsersTests
         Assert.Equal("Administrators", byID.Nhom.GroupName)
         Assert.True(byID.CheckUserName(name))
         Assert.False(byID.CheckUserName(Db.Unique("none")))
+        Dim twin = byID.Copy()
+        Assert.Equal({0, user.ID}, {twin.ID, byID.ID})
+        ' A row is redrawn from its item, alone and at its position.
+        Dim lv As New ListView
+        lv.Columns.AddRange({New ColumnHeader, New ColumnHeader, New ColumnHeader})
+        byID.ShowToListView(lv)
+        Dim row As Object = lv.Items(0)
+        byID.Description = "Night desk"
+        Using New Dialogs()
+            Assert.True(byID.ShowToListView(row))
+        End Using
+        Assert.Equal({name, "Night desk", "Administrators"}, lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(3).Select(Function(c) c.Text))
+        byID.Description = "Day desk"
+        Using New Dialogs()
+            Assert.True(byID.ShowToListView(row, 0))
+        End Using
+        Assert.Equal("Day desk", lv.Items(0).SubItems(1).Text)
         ' The same name again, through Nhập người dùng: refused, the dialog stays open, nothing stored.
         Dim entered As New BSColNguoiDung With {.DBWork = Conn, .DataIOMethod = BNHDatabeseIOMethod.SQLServer}
         Using d As New Dialogs(Sub(f)
@@ -115,11 +132,13 @@ Public Class UsersTests
         Assert.Equal(1, CInt(Db.Scalar(Conn, "SELECT count(*) FROM pg_roles WHERE rolname = @p0", names(0))))
         Dim all As New BSColNguoiDung With {.DBWork = Conn}
         all.LoadAll()
+        Assert.Same(all.Cast(Of BSNguoiDung).First(), all(0))
         Dim doomed As New BSColNguoiDung
         doomed.Add(all.Cast(Of BSNguoiDung).Single(Function(u) u.UserName = names(0)))
         Using New Dialogs()
-            Assert.True(BSSubFunction.DeleteUsers(doomed))
+            Assert.True(BSSubFunction.DeleteUsers(doomed, all))
         End Using
+        Assert.DoesNotContain(names(0), all.Cast(Of BSNguoiDung).Select(Function(u) u.UserName))
         all = New BSColNguoiDung With {.DBWork = Conn}
         all.LoadAll()
         Dim left = all.Cast(Of BSNguoiDung).Select(Function(u) u.UserName).ToList()
@@ -130,11 +149,16 @@ Public Class UsersTests
     <Fact>
     Public Sub GroupsAreAddedEditedAndDeleted()
         Dim code = Db.Unique("G")
-        Dim group As New BSNhom With {.DBWork = Conn}
-        Using New Dialogs(Dialogs.Fill("cmdOk", "txtGroupCode", code, "txtGroupName", "Night shift"))
+        Dim group As New BSNhom With {.DBWork = Conn, .CapDo = 3}
+        Using d As New Dialogs(Dialogs.Fill("cmdOk", "txtGroupCode", code, "txtGroupName", "Night shift", "txtCapDo", ""))
             Assert.True(group.Show())
+            Assert.Empty(d.Messages)
         End Using
+        Assert.Equal(0, group.CapDo)
         Assert.True(group.Save())
+        Dim twin = group.Copy()
+        Assert.NotEqual(0, group.ID)
+        Assert.Equal(0, twin.ID)
         Using New Dialogs(Dialogs.Fill("cmdOk", "txtGroupName", "Day shift"))
             Assert.True(group.Show())
         End Using
@@ -160,6 +184,35 @@ Public Class UsersTests
     End Sub
 
     <Fact>
+    Public Sub TheListsKeepOnlyWhatWasSavedOrDeleted()
+        Dim groups As New BSColNhom With {.DBWork = New SqlClient.SqlConnection}
+        groups.UpdateData(Nothing)
+        Dim form = Application.OpenForms.OfType(Of frmListviewBS).Last()
+        Dim lv = CType(Dialogs.Control(form, "lvListview"), ListView)
+        lv.Items(0).Selected = True
+        Using d As New Dialogs(Dialogs.Fill("cmdOk", "txtGroupCode", Db.Unique("G"), "txtGroupName", "Lost"))
+            form.lvListview_DoubleClick(Nothing, EventArgs.Empty)
+            Assert.Single(d.Messages)
+        End Using
+        Assert.Equal({0, 1}, {groups.Count, lv.Items.Count})
+        form.Close()
+        Dim user = NewUser(Db.Unique("kept"), "pw")
+        Dim users As New BSColNguoiDung With {.DBWork = Conn}
+        users.LoadAll()
+        users.UpdateData(Nothing, New BSColNhom, Nothing)
+        form = Application.OpenForms.OfType(Of frmListviewBS).Last()
+        lv = CType(Dialogs.Control(form, "lvListview"), ListView)
+        Dim row = lv.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = user.UserName)
+        CType(row.Tag, BSNguoiDung).DBWork = New SqlClient.SqlConnection
+        row.Selected = True
+        Using New Dialogs()
+            form.mnuGroupDelete_Click(Nothing, EventArgs.Empty)
+        End Using
+        Assert.Contains(row, lv.Items.Cast(Of ListViewItem))
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub PasswordsAreEncryptedWithTheProgramKeyAndLoginsBecomeRoles()
         Dim text = "Mật khẩu"
         BSSubFunction.Encrypting(text)
@@ -167,7 +220,13 @@ Public Class UsersTests
         BSSubFunction.Decrypting(text)
         Assert.Equal("Mật khẩu", text)
         Dim user = NewUser(Db.Unique("login"), "pw")
+        Dim database = Conn.Database
         Assert.True(user.AddUserTOSQLServer())
         Assert.Equal(1, CInt(Db.Scalar(Conn, "SELECT count(*) FROM pg_roles WHERE rolname = @p0", user.UserName)))
+        ' The same login again fails; the connection is back on the program's database.
+        Using New Dialogs()
+            Assert.False(user.AddUserTOSQLServer())
+        End Using
+        Assert.Equal(database, Conn.Database)
     End Sub
 End Class

@@ -324,6 +324,7 @@ Public Class BSNguoiDung
             cmd = Nothing
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -375,6 +376,7 @@ Public Class BSNguoiDung
             cmd = Nothing
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -7,11 +7,13 @@ Public Class BSSubFunction
         Dim pCrypt As New BSSymmCrypto
         pCrypt.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
         Value = pCrypt.Decrypting(Value, KEY_CRYT)
+        Return True
     End Function
     Public Shared Function Encrypting(ByRef Value As String) As Boolean
         Dim pCrypt As New BSSymmCrypto
         pCrypt.SetSymmProvider(BSSymmCrypto.SymmProvEnum.DES)
         Value = pCrypt.Encrypting(Value, KEY_CRYT)
+        Return True
     End Function
 
     ''These class ...PhanLoaiObejctBS.. dieu khien: Insert/Update/Delete

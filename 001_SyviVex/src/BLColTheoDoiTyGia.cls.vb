@@ -361,14 +361,13 @@ Public Class BLColTheoDoiTyGia
 	End Property
 
 	''' <summary>
-	''' SortedList.Item looks up by key, not by position, so nPos must equal a key. An absent key
-	''' gives Nothing.
+	''' The zero-based position in key order; one past the end is refused with a message.
 	''' </summary>
 	Default Public ReadOnly Property Item(ByVal nPos As Integer) As BLTheoDoiTyGia
 		Get
 			'used when referencing an element in the collection
 			Try
-				Item = CType(mCol.Item(nPos), BLTheoDoiTyGia)
+				Item = CType(mCol.GetByIndex(nPos), BLTheoDoiTyGia)
 			Catch ex As Exception
 				System.Windows.Forms.MessageBox.Show(ex.Message)
 			End Try

@@ -415,9 +415,8 @@ Public Class BSColTheoDoiHanhDong
         End Get
     End Property
     ''' <summary>
-    ''' An Integer argument binds here, but the lookup is still by key, not by position. nPos
-    ''' acts as a position only while the keys are exactly 0 to Count - 1, as the Count-keyed
-    ''' Add produces. A key that is not present returns Nothing without raising an error.
+    ''' An Integer argument binds here: the zero-based position in key order. One past the end is
+    ''' refused with a message.
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal nPos As Integer) As BSTheoDoiHanhDong
         Get
@@ -426,7 +425,7 @@ Public Class BSColTheoDoiHanhDong
                 ' vntIndexKey contains either the Index or Key to the collection,
                 ' this is why it is declared as a Variant
                 ' Syntax: Set foo = x.Item(xyz) or Set foo = x.Item(5)
-                Item = mCol.Item(nPos)
+                Item = mCol.GetByIndex(nPos)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

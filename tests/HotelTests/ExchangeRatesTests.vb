@@ -66,15 +66,16 @@ Public Class ExchangeRatesTests
 
     <Fact>
     Public Sub TheListTakesARateAfterARemovalAndTheFlagDeleteGoesThroughEveryRate()
-        Dim col As New BLColTheoDoiTyGia
+        Dim col As New BLColTheoDoiTyGia, last As New BLTheoDoiTyGia
         Using d As New Dialogs()
             col.Add(New BLTheoDoiTyGia)
             col.Add(New BLTheoDoiTyGia)
             col.Remove(CObj(0))
-            col.Add(New BLTheoDoiTyGia)
+            col.Add(last)
             Assert.Empty(d.Messages)
         End Using
         Assert.Equal(2, col.Count)
+        Assert.Same(last, col(1))
         Dim byID As New BLColTheoDoiTyGia
         byID.Add(New BLTheoDoiTyGia With {.ID = 7}, True)
         byID.Add(New BLTheoDoiTyGia With {.ID = 8}, True)

@@ -951,6 +951,7 @@ Public Class BSNguoiDung
                     Else
                         mvarUserName = .txtUserName.Text.Trim
                     End If
+                    mvarID = 0
                     Me.LoadByUserName()
 
                     If mvarID <> 0 Then
@@ -999,19 +1000,19 @@ Public Class BSNguoiDung
                             mvarUserName = .txtUserName.Text.Trim
                         End If
 
+                        mvarID = 0
                         Me.LoadByUserName()
                         If mvarID <> 0 Then
                             If mvarPassword.Trim = .txtPassword.Text.Trim Then
                                 LogIn = True
                             Else
                                 MessageBox.Show("Mật khẩu không hợp lệ!", "LogIn", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                                .txtUserName.Select()
-                                .ShowDialog()
+                                mvarPassword = ""
+                                LogIn = Me.LogIn(frmRef)
                             End If
                         Else
                             MessageBox.Show("Không tìm thấy người dùng này!", "LogIn", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            .txtUserName.Select()
-                            .ShowDialog()
+                            LogIn = Me.LogIn(frmRef)
 
                         End If
                     Else

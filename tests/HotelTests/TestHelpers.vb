@@ -40,8 +40,9 @@ Friend Class Dialogs
     End Sub
 
     Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
+        Seen.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible Then Seen.Remove(f) : Continue For
+            If Not f.Visible Then Continue For
             If Not f.Modal OrElse Seen.Contains(f) Then Continue For
             Seen.Add(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

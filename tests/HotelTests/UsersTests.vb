@@ -28,6 +28,14 @@ Public Class UsersTests
         Dim r = Login(Typed("admin", "wrong"), Typed("admin", "admin"))
         Assert.True(r.Ok)
         Assert.Equal({"Mật khẩu không hợp lệ!"}, r.Messages)
+        r = Login(Typed("admin", "wrong"), Typed(Db.Unique("nobody"), ""), Typed("admin", "admin"))
+        Assert.True(r.Ok)
+        Assert.Equal({"Mật khẩu không hợp lệ!", "Không tìm thấy người dùng này!"}, r.Messages)
+        Dim user As New BSNguoiDung With {.DBWork = Conn, .DataIOMethod = BNHDatabeseIOMethod.SQLServer}
+        Using d As New Dialogs(Typed("admin", "wrong"), Dialogs.Fill("cmdOK", "txtUserName", "admin"), Typed(Db.Unique("nobody"), ""), Typed("admin", "admin"))
+            Assert.True(user.LogIn(New frmLog_In))
+            Assert.Equal({"Mật khẩu không hợp lệ!", "Mật khẩu không hợp lệ!", "Không tìm thấy người dùng này!"}, d.Messages)
+        End Using
         r = Login(Typed(Db.Unique("nobody"), "x"))
         Assert.False(r.Ok)
         Assert.Equal({"Không tìm thấy người dùng này!"}, r.Messages)

@@ -1,5 +1,4 @@
 Imports BLData60
-Imports HotelSystemOptions
 Imports System.Data.SqlClient
 ''' <summary>
 ''' One issued key card record, holding the room, guest, stay dates, lock status and the user who
@@ -21,7 +20,7 @@ Public Class DATA_FOLogKeyCard_CLS
 
     Private Shared m_Count As Integer
 
-    Private M_ID As Integer
+    Private m_CountMe As Integer
     Private m_IsSpyAction As Boolean
     ''' <summary>
     ''' String fields such as this one are not set by either constructor, so they stay Nothing, not
@@ -32,7 +31,7 @@ Public Class DATA_FOLogKeyCard_CLS
     Private n_IsValid As Integer
     Private s_Roompass As String
     Private n_IsCopyKey As Integer
-    Private n_UserName As String
+    Private s_UserName As String
     Private s_GuestName As String
     Private n_ID As Integer
     Private m_Parent As Integer
@@ -53,7 +52,7 @@ Public Class DATA_FOLogKeyCard_CLS
 
     Public ReadOnly Property Count() As Integer
         Get
-            Return M_ID
+            Return m_CountMe
         End Get
     End Property
 
@@ -109,10 +108,10 @@ Public Class DATA_FOLogKeyCard_CLS
     End Property
     Public Property UserName() As String
         Get
-            Return n_UserName
+            Return s_UserName
         End Get
         Set(ByVal Value As String)
-            n_UserName = Value
+            s_UserName = Value
         End Set
     End Property
 
@@ -263,7 +262,7 @@ Public Class DATA_FOLogKeyCard_CLS
     ''' </summary>
     Friend Sub FillFrom(ByVal row As Object())
         Dim v = row.Select(Function(x) If(IsDBNull(x), Nothing, x)).ToArray()
-        m_FOServer = If(v(0), "") : n_IsValid = v(1) : s_Roompass = If(v(2), "") : n_IsCopyKey = v(3) : n_UserName = If(v(4), "")
+        m_FOServer = If(v(0), "") : n_IsValid = v(1) : s_Roompass = If(v(2), "") : n_IsCopyKey = v(3) : s_UserName = If(v(4), "")
         s_GuestName = If(v(5), "") : n_ID = v(6) : m_Parent = v(7) : M_InHouse = v(8) : n_CardNo = v(9) : m_SoPhong = If(v(10), "")
         m_DateIn = v(11) : m_DateOut = v(12) : m_TGTN = v(13) : m_NguoiDung.ID = v(14) : m_CapDo = v(15) : m_GhiChu = If(v(16), "")
     End Sub
@@ -317,7 +316,7 @@ Public Class DATA_FOLogKeyCard_CLS
             If n_ID <> 0 OrElse Not IsAccess Then Param(cmd, "@mvarID", n_ID)
             If n_ID = 0 AndAlso Not IsAccess Then cmd.Parameters("@mvarID").Direction = ParameterDirection.Output
             For Each p In {("FOServer", CObj(m_FOServer)), ("IsValid", n_IsValid), ("RoomPass", s_Roompass), ("IsCopyKey", n_IsCopyKey),
-                           ("UserName", n_UserName), ("GuestName", s_GuestName), ("Parent", m_Parent), ("InHouse", M_InHouse), ("CardNo", n_CardNo),
+                           ("UserName", s_UserName), ("GuestName", s_GuestName), ("Parent", m_Parent), ("InHouse", M_InHouse), ("CardNo", n_CardNo),
                            ("SoPhong", m_SoPhong), ("DateIn", m_DateIn), ("DateOut", m_DateOut), ("TGTN", m_TGTN), ("NguoiDung", m_NguoiDung.ID),
                            ("CapDo", m_CapDo), ("GhiChu", m_GhiChu)}
                 Param(cmd, "@mvar" & p.Item1, p.Item2)
@@ -381,7 +380,7 @@ Public Class DATA_FOLogKeyCard_CLS
         MyBase.New()
         TableName = "DATA_FOLogKeyCard"
         m_Count += 1
-        M_ID = m_Count
+        m_CountMe = m_Count
         m_NguoiDung = New PRINOVO.BSNguoiDung
 
         m_IsSpyAction = False
@@ -408,7 +407,7 @@ Public Class DATA_FOLogKeyCard_CLS
         MyBase.New(Table)
 
         m_Count += 1
-        M_ID = m_Count
+        m_CountMe = m_Count
         m_NguoiDung = New PRINOVO.BSNguoiDung
 
         m_IsSpyAction = False
@@ -430,7 +429,7 @@ Public Class DATA_FOLogKeyCard_CLS
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As DATA_FOLogKeyCard_CLS
         Copy = CType(MemberwiseClone(), DATA_FOLogKeyCard_CLS)
         m_Count += 1
-        Copy.M_ID = m_Count
+        Copy.m_CountMe = m_Count
         Copy.n_ID = 0
         If IsSave Then
             If IsAccess Then Copy.Save(True) Else Copy.Save()

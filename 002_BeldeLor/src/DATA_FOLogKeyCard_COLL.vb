@@ -1,7 +1,6 @@
 Imports BLData60
 
 Imports System.Windows.Forms
-Imports HotelSystemOptions
 
 ''' <summary>
 ''' A set of key card records kept in a SortedList. IEnumerable lets callers loop over it with For
@@ -148,17 +147,17 @@ Public Class DATA_FOLogKeyCard_COLL
     Public Function LoadByParent(ByRef Parent As DATA_FOLogKeyCard_CLS.LockStatus, Optional ByVal nMinutesBefore As Integer = 5, Optional ByVal sFOServer As String = "", Optional ByRef prg As Object = Nothing) As Boolean
         Return LoadRows("_Load_ByParent", False, "@mvarParent", CInt(Parent), "@mvarMinutesBefore", nMinutesBefore, "@mvarFOServer", sFOServer)
     End Function
-    ''' <summary>Deletes each item by its own IO mode (2 Access, 3 SQL Server), then empties the collection.</summary>
+    ''' <summary>Deletes each item by its own IO mode (Access or SQL Server), then empties the collection.</summary>
     Public Overrides Function Delete() As Boolean
         For Each mObj As DATA_FOLogKeyCard_CLS In m_coll.Values
-            If mObj.DataIOMethod = 2 Then mObj.Delete(True) Else If mObj.DataIOMethod = 3 Then mObj.Delete()
+            If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then mObj.Delete(True) Else If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then mObj.Delete()
         Next
         RemoveAll()
         Return True
     End Function
     Public Overrides Function Save() As Boolean
         For Each mObj As DATA_FOLogKeyCard_CLS In m_coll.Values
-            If mObj.DataIOMethod = 2 Then mObj.Save(True) Else If mObj.DataIOMethod = 3 Then mObj.Save()
+            If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then mObj.Save(True) Else If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then mObj.Save()
         Next
         Return True
     End Function

@@ -1,6 +1,5 @@
 Imports BLData60
 Imports System.Windows.Forms
-Imports HotelSystemOptions
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 
@@ -11,14 +10,14 @@ Imports System.Data.SqlClient
 Public Class DATA_FOLogKeyCard_Ctrl
     Inherits BNHBaseDataClass
     Private Shared m_Count As Integer
-    Private M_ID As Integer
+    Private m_CountMe As Integer
     Public Const ADD_NEW_ITEM = "BNH_ADDNEW"
     Sub New()
 
     End Sub
     Public ReadOnly Property Count() As Integer
         Get
-            Return M_ID
+            Return m_CountMe
         End Get
     End Property
 
@@ -56,7 +55,7 @@ Public Class DATA_FOLogKeyCard_Ctrl
     ''' This overload takes a typed ListView and a whole collection. AddItem is False unless the
     ''' caller passes it.
     ''' </summary>
-    Public Shared Function ShowToListView(ByRef mCol As DATA_FOLogKeyCard_COLL, ByRef [Lv] As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
+    Public Shared Function ShowToListView(ByRef mCol As DATA_FOLogKeyCard_COLL, ByRef Lv As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
         Lv.ListViewItemSorter = Nothing
         If AddItem Then
             Dim item = Lv.Items.Add("Add New...")
@@ -70,9 +69,9 @@ Public Class DATA_FOLogKeyCard_Ctrl
     End Function
 
     ''' <summary>
+    ''' Shows mObj in its dialog; True when it closes with OK, the record then holding the form's values (not saved).
     ''' Both optional arguments are ByRef, so a variable the caller passes here may be reassigned.
     ''' </summary>
-    ''' <summary>Shows mObj in its dialog; True when it closes with OK, the record then holding the form's values (not saved).</summary>
     Public Shared Function Show(ByRef mObj As DATA_FOLogKeyCard_CLS, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As PRINOVO.BSNguoiDung = Nothing) As Boolean
         Using frm As New DATA_FOLogKeyCard_FRM With {.mObject = mObj, .UserLogin = mObjLogin}
             If Trim(frmCaption) <> "" Then frm.Text = frmCaption

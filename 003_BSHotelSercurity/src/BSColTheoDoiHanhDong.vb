@@ -360,12 +360,12 @@ Public Class BSColTheoDoiHanhDong
             mEnumerator = mCol.GetEnumerator()
             While mEnumerator.MoveNext()
                 mObj = mEnumerator.Value
-                ' Only objects whose DataIOMethod is 2 or 3 are deleted from the database. Any
+                ' Only objects kept in Access or SQL Server are deleted from the database. Any
                 ' other object is skipped there but still removed from the collection by
                 ' RemoveAll below.
-                If mObj.DataIOMethod = 2 Then
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = 3 Then
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
                     mObj.Delete()
                 End If
             End While
@@ -386,11 +386,11 @@ Public Class BSColTheoDoiHanhDong
             mEnumerator = mCol.GetEnumerator()
             While mEnumerator.MoveNext()
                 mObj = mEnumerator.Value
-                ' Objects whose DataIOMethod is neither 2 nor 3 are left unsaved, with no
+                ' Objects kept in neither Access nor SQL Server are left unsaved, with no
                 ' message shown.
-                If mObj.DataIOMethod = 2 Then
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_MDB Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = 3 Then
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.ZENLETEC_DB_AUTO_SQLSERVER Then
                     mObj.Save()
                 End If
             End While
@@ -567,7 +567,7 @@ Public Class BSColTheoDoiHanhDong
             Dim mLv As New ListViewItem
             mLv.Text = "Add New..."
             ' The Tag marks this row as the add-new entry rather than a record.
-            mLv.Tag = "BNH_ADD_NEW"
+            mLv.Tag = ADD_NEW_ITEM
             Lv.Items.Add(mLv)
             ' The item already holds one subitem for its text, so this gives Columns.Count + 1
             ' subitems in total. For example, 3 columns give 4 subitems, all blank except the
@@ -682,7 +682,7 @@ Public Class BSColTheoDoiHanhDong
 
         Dim cmd As New SqlClient.SqlCommand
         Dim reader As SqlClient.SqlDataReader
-        Dim CommandLoadByNgayThang As String
+        Dim CommandLoadByNgayThangVaHanhDong As String
 
         Dim row As Object
         Dim rows As ArrayList
@@ -691,8 +691,8 @@ Public Class BSColTheoDoiHanhDong
 
         Try
             ' Get data from DBServer to collection
-            CommandLoadByNgayThang = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangActionID"
-            cmd.CommandText = CommandLoadByNgayThang
+            CommandLoadByNgayThangVaHanhDong = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangActionID"
+            cmd.CommandText = CommandLoadByNgayThangVaHanhDong
             cmd.Connection = Me.DBWork
             cmd.Parameters.Add("@mvarNgayDau", NgayDau)
             cmd.Parameters.Add("@mvarNgayCuoi", NgayCuoi)
@@ -727,7 +727,7 @@ Public Class BSColTheoDoiHanhDong
 
         Dim cmd As New SqlClient.SqlCommand
         Dim reader As SqlClient.SqlDataReader
-        Dim CommandLoadByNgayThang As String
+        Dim CommandLoadByNgayThangVaObjectID As String
 
         Dim row As Object
         Dim rows As ArrayList
@@ -736,8 +736,8 @@ Public Class BSColTheoDoiHanhDong
 
         Try
             ' Get data from DBServer to collection
-            CommandLoadByNgayThang = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangObjectID"
-            cmd.CommandText = CommandLoadByNgayThang
+            CommandLoadByNgayThangVaObjectID = "BS_DATA_TheoDoiHoatDong_Load_ByNgayThangObjectID"
+            cmd.CommandText = CommandLoadByNgayThangVaObjectID
             cmd.Connection = Me.DBWork
             cmd.Parameters.Add("@mvarNgayDau", NgayDau)
             cmd.Parameters.Add("@mvarNgayCuoi", NgayCuoi)
@@ -772,7 +772,7 @@ Public Class BSColTheoDoiHanhDong
 
         Dim cmd As New SqlClient.SqlCommand
         Dim reader As SqlClient.SqlDataReader
-        Dim CommandLoadByNgayThang As String
+        Dim CommandLoadByObjectID As String
 
         Dim row As Object
         Dim rows As ArrayList
@@ -781,8 +781,8 @@ Public Class BSColTheoDoiHanhDong
 
         Try
             ' Get data from DBServer to collection
-            CommandLoadByNgayThang = "BS_DATA_TheoDoiHoatDong_Load_ByObjectID"
-            cmd.CommandText = CommandLoadByNgayThang
+            CommandLoadByObjectID = "BS_DATA_TheoDoiHoatDong_Load_ByObjectID"
+            cmd.CommandText = CommandLoadByObjectID
             cmd.Connection = Me.DBWork
             cmd.Parameters.Add("@mvarObjectID", nObjectID)
             cmd.CommandType = CommandType.StoredProcedure
@@ -858,7 +858,7 @@ Public Class BSColTheoDoiHanhDong
 
         Dim cmd As New SqlClient.SqlCommand
         Dim reader As SqlClient.SqlDataReader
-        Dim CommandLoadByNgayThang As String
+        Dim CommandLoadByNgayThangVaUser As String
 
         Dim row As Object
         Dim rows As ArrayList
@@ -867,8 +867,8 @@ Public Class BSColTheoDoiHanhDong
 
         Try
             ' Get data from DBServer to collection
-            CommandLoadByNgayThang = Me.TableName & "_Load_ByNgayThangVaUser"
-            cmd.CommandText = CommandLoadByNgayThang
+            CommandLoadByNgayThangVaUser = Me.TableName & "_Load_ByNgayThangVaUser"
+            cmd.CommandText = CommandLoadByNgayThangVaUser
             cmd.Connection = Me.DBWork
             cmd.Parameters.Add("@mvarNgayDau", NgayDau)
             cmd.Parameters.Add("@mvarNgayCuoi", NgayCuoi)

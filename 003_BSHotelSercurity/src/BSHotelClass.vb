@@ -64,7 +64,7 @@ Public Class BSHotelEnumConst
         DATA_FOTracerMessage = 51
         DATA_CHTheoDoiGiaTri = 52
         DATA_FOGroupFolio = 53
-        DATA_FOChiTietGiaoDichNhaHang54 = 54
+        DATA_FOChiTietGiaoDichNhaHang = 54
 
         DMUC_CHTaiKhoanThongKe = 55
 

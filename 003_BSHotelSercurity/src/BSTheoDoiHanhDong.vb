@@ -178,8 +178,8 @@ Public Class BSTheoDoiHanhDong
             nRecord.Close()
             ' The user is read through the same connection and storage mode as this entry, so it
             ' comes from the same database.
-            CType(mvarParent, BNHBaseDataClass).DBWork = DBWork
-            CType(mvarParent, BNHBaseDataClass).DataIOMethod = DataIOMethod
+            mvarParent.DBWork = DBWork
+            mvarParent.DataIOMethod = DataIOMethod
             mvarParent.Load()
             sqlCmd = Nothing
             Load = True
@@ -214,8 +214,8 @@ Public Class BSTheoDoiHanhDong
             End If
             ' Closed before the parent reads through the same ACCWork connection.
             nRecord.Close()
-            CType(mvarParent, BNHBaseDataClass).ACCWork = ACCWork
-            CType(mvarParent, BNHBaseDataClass).DataIOMethod = DataIOMethod
+            mvarParent.ACCWork = ACCWork
+            mvarParent.DataIOMethod = DataIOMethod
             mvarParent.Load(True)
             sqlCmd = Nothing
             Load = True
@@ -508,7 +508,6 @@ Public Class BSTheoDoiHanhDong
             Exit Function
         End If
         '
-        sqlCmd = New SqlCommand
         sqlCmd.CommandText = TableName & "_Delete"
         sqlCmd.Connection = DBWork
         sqlCmd.CommandType = CommandType.StoredProcedure
@@ -533,7 +532,6 @@ Public Class BSTheoDoiHanhDong
             Exit Function
         End If
         '
-        sqlCmd = New OleDbCommand
         sqlCmd.CommandText = TableName & "_Delete"
         sqlCmd.Connection = ACCWork
         sqlCmd.CommandType = CommandType.StoredProcedure
@@ -560,7 +558,6 @@ Public Class BSTheoDoiHanhDong
             Exit Function
         End If
         '
-        sqlCmd = New SqlCommand
         sqlCmd.CommandText = TableName & "_Delete_ByParent"
         sqlCmd.Connection = DBWork
         sqlCmd.CommandType = CommandType.StoredProcedure
@@ -584,7 +581,6 @@ Public Class BSTheoDoiHanhDong
             Exit Function
         End If
         '
-        sqlCmd = New OleDbCommand
         sqlCmd.CommandText = TableName & "_Delete_ByParent"
         sqlCmd.Connection = ACCWork
         sqlCmd.CommandType = CommandType.StoredProcedure

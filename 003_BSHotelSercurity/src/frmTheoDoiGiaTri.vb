@@ -73,7 +73,7 @@ Friend Class frmTheoDoiGiaTri
             End If
         Catch ex As Exception
             strError = "NgayThang sai"
-            GoTo Error0
+            GoTo TheEnd
         End Try
 
         Try
@@ -82,11 +82,11 @@ Friend Class frmTheoDoiGiaTri
             End If
         Catch ex As Exception
             strError = "TGTN sai"
-            GoTo Error0
+            GoTo TheEnd
         End Try
 
         Return True
-Error0:
+TheEnd:
         MessageBox.Show(strError, Col.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Return False
     End Function

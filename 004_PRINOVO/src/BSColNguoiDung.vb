@@ -2,8 +2,6 @@ Imports System.Data.OleDb
 Imports System.Data.SqlClient
 
 Imports BLData60.BNHEnumData
-Imports BLData60.BNHGModule
-Imports BLData60.ZENLETECFunctions
 
 Public Class BSColNguoiDung
     Inherits BLData60.BNHBaseDataClass
@@ -44,7 +42,7 @@ Public Class BSColNguoiDung
 
 #Region "Individual Get"
 
-    Private Function GetObject1(ByRef mObj As BSNguoiDung, ByVal mRow As Object) As Boolean
+    Private Function GetObjectUndecrypted(ByRef mObj As BSNguoiDung, ByVal mRow As Object) As Boolean
         Try
             mObj = New BSNguoiDung
             mObj.DBWork = Me.DBWork
@@ -155,7 +153,7 @@ Public Class BSColNguoiDung
 #End Region
 
 #Region "Collection Get"
-    Public Function LoadAll(Optional ByVal bIs1 As Integer = 0) As Boolean
+    Public Function LoadAll(Optional ByVal nUndecrypted As Integer = 0) As Boolean
         Dim mCom As SqlCommand
         mCom = New SqlCommand
         Dim mRw As SqlDataReader
@@ -180,10 +178,10 @@ Public Class BSColNguoiDung
             End While
             mRw.Close()
             For Each Obj In mAList
-                If bIs1 = 0 Then
+                If nUndecrypted = 0 Then
                     GetObject(mObj, Obj)
                 Else
-                    GetObject1(mObj, Obj)
+                    GetObjectUndecrypted(mObj, Obj)
                 End If
 
                 Add(mObj)
@@ -367,7 +365,7 @@ Public Class BSColNguoiDung
                 .Col = Me
                 .mObject = New BSNguoiDung(Me.TableName) With {.DBWork = DBWork}
                 .mObject.SetControlToObject(frm)
-                If Trim(frmCaption) <> "" Then CType(frm, Form).Text = frmCaption
+                If Trim(frmCaption) <> "" Then .Text = frmCaption
                 .PrepareControls()
                 .mObject.ShowObject()
                 .ShowDialog()
@@ -396,7 +394,7 @@ Public Class BSColNguoiDung
         If AddItem = True Then
             tmpItem = New System.Windows.Forms.ListViewItem
             tmpItem.Text = "Add New..."
-            tmpItem.Tag = "ZENLETEC_ADD_NEW"
+            tmpItem.Tag = ADD_NEW_ITEM
             Lv.Items.Add(tmpItem)
             For i = 1 To Lv.Columns.Count
                 tmpItem.SubItems.Add("")

@@ -255,7 +255,7 @@ Public Class BSNguoiDung
                 txtPassword.Text = .mvarPassword
                 txtRetypePass.Text = .mvarPassword
                 txtDescription.Text = .mvarDescription
-                cboNhom.SelectedIndex = CType(cboNhom, ComboBox).FindStringExact(.mvarNhom.GroupName)
+                cboNhom.SelectedIndex = cboNhom.FindStringExact(.mvarNhom.GroupName)
                 txtCapDo.Text = IIf(.mvarCapDo <> 0, .mvarCapDo.ToString("###,###"), 0)
             End With
             Return True
@@ -471,14 +471,14 @@ Public Class BSNguoiDung
         Try
             cmd.ExecuteNonQuery()
             If mvarID = 0 Then
-                Dim Cmd1 As New OleDb.OleDbCommand
-                Cmd1.Connection = ACCWork
-                Cmd1.CommandText = "SELECT @@IDENTITY "
+                Dim cmdGetID As New OleDb.OleDbCommand
+                cmdGetID.Connection = ACCWork
+                cmdGetID.CommandText = "SELECT @@IDENTITY "
                 Try
-                    mvarID = Cmd1.ExecuteScalar
-                    Cmd1 = Nothing
+                    mvarID = cmdGetID.ExecuteScalar
+                    cmdGetID = Nothing
                 Catch ex As Exception
-                    Cmd1 = Nothing
+                    cmdGetID = Nothing
                     MessageBox.Show(ex.Message.ToString & "Can't get object's ID after inserted to database", Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
@@ -690,7 +690,6 @@ Public Class BSNguoiDung
 
         If mvarID = 0 Then Return True
 
-        cmd = New SqlCommand
 
         cmd.CommandText = Me.TableName & "_Delete"
         cmd.Connection = Me.DBWork
@@ -714,7 +713,6 @@ Public Class BSNguoiDung
 
         If mvarID = 0 Then Return True
 
-        cmd = New OleDb.OleDbCommand
 
         cmd.CommandText = Me.TableName & "_Delete"
         cmd.Connection = Me.ACCWork
@@ -739,7 +737,6 @@ Public Class BSNguoiDung
 
         If mvarID = 0 Then Return True
 
-        cmd = New SqlCommand
 
         cmd.CommandText = Me.TableName & "_Delete_ByParent"
         cmd.Connection = Me.DBWork
@@ -762,7 +759,6 @@ Public Class BSNguoiDung
 
         If mvarID = 0 Then Return True
 
-        cmd = New OleDb.OleDbCommand
 
         cmd.CommandText = Me.TableName & "_Delete_ByParent"
         cmd.Connection = Me.ACCWork

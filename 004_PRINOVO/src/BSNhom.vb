@@ -561,7 +561,6 @@ Public Class BSNhom
         ' An ID of 0 was never stored, so there is no row to delete and the call counts as
         ' success.
         If mvarID = 0 Then Return True
-        cmd = New SqlCommand
         cmd.CommandText = TableName & "_Delete"
         cmd.Connection = DBWork
         cmd.CommandType = CommandType.StoredProcedure
@@ -577,7 +576,6 @@ Public Class BSNhom
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDbCommand
         If mvarID = 0 Then Return True
-        cmd = New OleDbCommand
         cmd.CommandText = TableName & "_Delete"
         cmd.Connection = ACCWork
         cmd.CommandType = CommandType.StoredProcedure

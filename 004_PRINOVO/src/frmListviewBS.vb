@@ -132,7 +132,7 @@ Public Class frmListviewBS
             lstItem.Text = "<Thêm mới>.."
             ' The String tag marks the add-new row; every handler tells it apart from data rows by
             ' its Tag being a String.
-            lstItem.Tag = "ZENLETEC_ADD_NEW"
+            lstItem.Tag = ADD_NEW_ITEM
             ' It is added before this call's data rows, so it comes ahead of them in the list.
             Me.lvListview.Items.Add(lstItem)
             Dim i As Integer
@@ -338,7 +338,6 @@ Public Class frmListviewBS
     Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
         Try
             If Me.lvListview.SelectedItems.Count = 0 OrElse TypeOf Me.lvListview.SelectedItems(0).Tag Is String Then Exit Sub
-            Dim oNhom As New frmListviewBS
             Select Case True
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassNguoiDung
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassMaTenParentCacQuyen
@@ -346,7 +345,6 @@ Public Class frmListviewBS
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNguoiDung
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNhom
             End Select
-            oNhom = Nothing
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, mLib.sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -357,7 +355,6 @@ Public Class frmListviewBS
             ' A selected data row is needed. Only user rows reach
             ' ChangePasswordWithoutOldPassword; the other kinds do nothing.
             If Me.lvListview.SelectedItems.Count = 0 OrElse TypeOf Me.lvListview.SelectedItems(0).Tag Is String Then Exit Sub
-            Dim oNhom As New frmListviewBS
             Select Case True
                 Case TypeClass = TypePhanLoaiObejctBS.BSClassNguoiDung
                     Dim oND As BSNguoiDung = Me.lvListview.SelectedItems(0).Tag
@@ -371,7 +368,6 @@ Public Class frmListviewBS
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNguoiDung
                 Case Me.mvarTypeClass = TypePhanLoaiObejctBS.BSClassPhanQuyenNhom
             End Select
-            oNhom = Nothing
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, mLib.sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -80,8 +80,7 @@ Public Class frmPhanQuyenNguoiDung
     ''' Always returns True, so Ok never stops here.
     ''' </summary>
     Private Function CheckValid() As Boolean
-        Dim b As Boolean = True
-        Return b
+        Return True
     End Function
 
 
@@ -264,9 +263,9 @@ Public Class frmPhanQuyenNguoiDung
     Private Function CheckRightExist(ByRef mRightID As Integer) As Boolean
         Dim bRet As Boolean
         Try
-            Dim y As BSPhanQuyenNguoiDung
-            For Each y In Me.mvarUserCurrent.Rights
-                If y.Quyen.ID = mRightID Then
+            Dim mUserRight As BSPhanQuyenNguoiDung
+            For Each mUserRight In Me.mvarUserCurrent.Rights
+                If mUserRight.Quyen.ID = mRightID Then
                     bRet = True
                     ' Leaves at the first match, so the rest of the list is not scanned.
                     Exit Try

@@ -2,7 +2,6 @@ Option Strict Off
 Imports System.Data
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports BLKhachHang101 = BL05KhachHang1.BLKhachHang1
 Imports PRINOVO
 
 ''' <summary>

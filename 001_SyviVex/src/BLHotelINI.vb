@@ -854,7 +854,6 @@ Public Class BLHotelINI
    Private Function GetKeyValue(ByVal Str As String) As Boolean
       Dim strDelimiter As String = "="
       Dim strValue As String
-      Dim strKey As String
       Dim arrString As String()
       arrString = Nothing
       ' The whole line is trimmed first, and the key and value are trimmed again below. This

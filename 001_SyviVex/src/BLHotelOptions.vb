@@ -108,16 +108,16 @@ Public Class BLHotelOptions
     ''' False.
     ''' </summary>
     Public Overridable Function Show(Optional ByRef frmCaption As String = "") As Boolean
-        Dim frm1 As New frmHotelOptions
+        Dim frm As New frmHotelOptions
         Try
-            With frm1
+            With frm
                 If Trim(frmCaption) <> "" Then
                     .Text = frmCaption
                 End If
                 .mObject = Me
                 ' The form's controls must be captured before ShowObject, which writes into them,
                 ' and before the handlers on these WithEvents fields can fire.
-                SetControlToObject(frm1)
+                SetControlToObject(frm)
                 .PrepareControls()
                 ShowObject()
                 .SetStatusControls()
@@ -132,7 +132,7 @@ Public Class BLHotelOptions
                 ' exists.
                 .Dispose()
             End With
-            frm1 = Nothing
+            frm = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Show = False
@@ -599,7 +599,6 @@ Public Class BLHotelOptions
         If mvarID = SystemOptions.TuyChonVoId Then
             Return True
         End If
-        myCmd = New SqlClient.SqlCommand
         myCmd.CommandText = TableName & "_Delete"
         myCmd.Connection = DBWork
         myCmd.CommandType = CommandType.StoredProcedure
@@ -617,7 +616,6 @@ Public Class BLHotelOptions
         If mvarID = SystemOptions.TuyChonVoId Then
             Return True
         End If
-        mycmdAccess = New OleDb.OleDbCommand
         mycmdAccess.CommandText = TableName & "_Delete"
         mycmdAccess.Connection = ACCWork
         mycmdAccess.CommandType = CommandType.StoredProcedure
@@ -640,7 +638,6 @@ Public Class BLHotelOptions
         If mvarID = SystemOptions.TuyChonVoId Then
             Return True
         End If
-        myCmd = New SqlClient.SqlCommand
         myCmd.CommandText = TableName & "_Delete_ByParent"
         myCmd.Connection = DBWork
         myCmd.CommandType = CommandType.StoredProcedure
@@ -659,7 +656,6 @@ Public Class BLHotelOptions
         If mvarID = SystemOptions.TuyChonVoId Then
             Return True
         End If
-        mycmdAccess = New OleDb.OleDbCommand
         mycmdAccess.CommandText = TableName & "_Delete_ByParent"
         mycmdAccess.Connection = ACCWork
         mycmdAccess.CommandType = CommandType.StoredProcedure

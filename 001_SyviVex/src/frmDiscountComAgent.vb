@@ -5,10 +5,8 @@ Imports System.Resources
 Imports System.Threading
 #Region "Imports"
 Imports BLData60
-Imports BHMDefine05
 Imports BL05KhachHang1
 Imports PRINOVO
-Imports Guest05
 Imports BSHotelSercurity
 Imports System.Windows.Forms
 #End Region
@@ -110,7 +108,7 @@ Friend Class frmDiscountComAgent
             End If
         Catch ex As Exception
             sMsg = "NgayThang sai"
-            GoTo NNN
+            GoTo TheEnd
         End Try
 
         Try
@@ -119,7 +117,7 @@ Friend Class frmDiscountComAgent
 
         End Try
         Return True
-NNN:
+TheEnd:
         ' Every message box in this form reads mvarObjCurrent.Title, so mObject must be set before
         ' the form is used.
         MessageBox.Show(sMsg, mvarObjCurrent.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -3,7 +3,6 @@ Option Explicit On
 Imports PRINOVO
 Imports System.Threading
 Imports System.Globalization
-Imports BHMDefine05
 ''' <summary>
 ''' Dialog with two modes. With InputData set, each OK adds an entry to Col and the form stays open
 ''' for the next one; otherwise OK just closes with DialogResult.OK.

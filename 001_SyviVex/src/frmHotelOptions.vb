@@ -1,11 +1,7 @@
 Option Strict Off
 Option Explicit On 
 
-Imports ZENLETECHotelOptions05.ZENLETECDefineApps
-Imports ZENLETECHotelOptions05.ZENLETECLanguage
 Imports System.Data.SqlClient
-Imports ZENLETECList05.ZENLETECControlList
-Imports BLData60.ZENLETECDataIO05
 Imports SOLVIZADefine05
 Partial Friend Class frmHotelOptions
     Inherits System.Windows.Forms.Form

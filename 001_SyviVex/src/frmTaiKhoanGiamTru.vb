@@ -1,7 +1,6 @@
 Imports BLData60.BLHTableAccountant
 Imports PRINOVO.BSNguoiDung
 Imports SOLVIZADefine05.ZENLETECDefineApps
-Imports BLKhachHang1.SOLVIZAClassParametersOption
 Friend Class frmTaiKhoanGiamTru
 	Inherits System.Windows.Forms.Form
     Sub New()

@@ -304,17 +304,17 @@ Public Class BLColTheoDoiTyGia
     End Function
 
 	Public Overrides Function Delete() As Boolean
-		Dim objInv As BLTheoDoiTyGia
+		Dim mObj As BLTheoDoiTyGia
         Try
             Dim myEnum As Collections.IDictionaryEnumerator = mCol.GetEnumerator
             While myEnum.MoveNext
-                objInv = CType(myEnum.Value, BLTheoDoiTyGia)
+                mObj = CType(myEnum.Value, BLTheoDoiTyGia)
                 ' A record with any other DataIOMethod is skipped here, but RemoveAll still drops
                 ' it from the collection.
-                If objInv.DataIOMethod = DataIOMethod.ExtendMethod Then
-                    objInv.Delete(True)
-                ElseIf objInv.DataIOMethod = DataIOMethod.StandardMethod Then
-                    objInv.Delete()
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ExtendMethod Then
+                    mObj.Delete(True)
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.StandardMethod Then
+                    mObj.Delete()
                 End If
             End While
             ' This runs only if every delete succeeded. After an exception the items stay in the
@@ -328,17 +328,17 @@ Public Class BLColTheoDoiTyGia
 	End Function
 
 	Public Overrides Function Save() As Boolean
-		Dim objInv As BLTheoDoiTyGia
+		Dim mObj As BLTheoDoiTyGia
         Dim myEnum As Collections.IDictionaryEnumerator
         Try
             myEnum = mCol.GetEnumerator
             While myEnum.MoveNext
-                objInv = CType(myEnum.Value, BLTheoDoiTyGia)
+                mObj = CType(myEnum.Value, BLTheoDoiTyGia)
                 ' Records whose DataIOMethod is neither value are not saved.
-                If objInv.DataIOMethod = DataIOMethod.ExtendMethod Then
-                    objInv.Save(True)
-                ElseIf objInv.DataIOMethod = DataIOMethod.StandardMethod Then
-                    objInv.Save()
+                If mObj.DataIOMethod = BNHDatabeseIOMethod.ExtendMethod Then
+                    mObj.Save(True)
+                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.StandardMethod Then
+                    mObj.Save()
                 End If
             End While
             Return True
